@@ -1,0 +1,54 @@
+Partial Class FrmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents dispAPPLIFILL_INFLIGHT As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INFLIGHT As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INFLIGHT As System.Windows.Forms.TextBox
+    Friend WithEvents despAPPLIFILL_CORRECTION As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_CORRECTION As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_CORRECTION As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_INFLILIMCO As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INFLILIMCO As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INFLILIMCO As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_LACKMAT As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_LACKMAT As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_LACKMAT As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_WAITTIME As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_WAITTIME As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_WAITTIME As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_ERRORTYPE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_ERRORTYPE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_ERRORTYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_ERRNEG As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_ERRNEG As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_ERRNEG As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_ERRPOS As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_ERRPOS As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_ERRPOS As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_PARENDFUNC As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_PARENDFUNC As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_PARENDFUNC As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_ENDFUNC As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_ENDFUNC As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_ENDFUNC As System.Windows.Forms.ComboBox
+    Friend WithEvents APPLIFILL_SENDPC As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_SENDPC As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_SENDPC As System.Windows.Forms.Label
+    Friend WithEvents TabDSINPUTS As System.Windows.Forms.TabPage
+    Friend WithEvents dispAPPLIFILL_RELAYFINE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_RELAYFINE As System.Windows.Forms.Label
+    Friend WithEvents dispAPPLIFILL_ENDINDICATION As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_ENDINDICATION As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_ENDINDICATION As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_RELAYCOARSE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_RELAYCOARSE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_RELAYCOARSE As System.Windows.Forms.ComboBox
+    Friend WithEvents APPLIFILL_RELAYFINE As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_RELAYB As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_RELAYB As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_RELAYB As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_RELAYA As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_RELAYA As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_RELAYA As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_RELAYERROR As System.Windows.Forms.Label
+End Class

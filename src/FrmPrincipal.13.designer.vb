@@ -1,0 +1,55 @@
+Partial Class FrmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LabelAPPLIFILL_RELAYERROR As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_RELAYERROR As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_RELAYPAUSE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_RELAYPAUSE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_RELAYPAUSE As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_RELAYACTIVE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_RELAYACTIVE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_RELAYACTIVE As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_INPUTBLOCK As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INPUTBLOCK As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INPUTBLOCK As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_INPUTCONTINUE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INPUTCONTINUE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INPUTCONTINUE As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_INPUTCANCEL As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INPUTCANCEL As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INPUTCANCEL As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_INPUTPAUSE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INPUTPAUSE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INPUTPAUSE As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_INPUTSTART As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_INPUTSTART As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_INPUTSTART As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_STARTCHECK As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_STARTCHECK As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_STARTCHECK As System.Windows.Forms.ComboBox
+    Friend WithEvents butCalibrarSalidaAnalogica As System.Windows.Forms.Button
+    Friend WithEvents butTWSPAN As System.Windows.Forms.Button
+    Friend WithEvents butTestOnline As System.Windows.Forms.Button
+    Friend WithEvents butDesconectar As System.Windows.Forms.Button
+    Friend WithEvents butReconectar As System.Windows.Forms.Button
+    Friend WithEvents dispAPPLIFILL_AOUT As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_AOUT As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_AOUT As System.Windows.Forms.ComboBox
+    Friend WithEvents dispAPPLIFILL_AFINE As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_AFINE As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_AFINE As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_ACOARS As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_ACOARS As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_ACOARS As System.Windows.Forms.TextBox
+    Friend WithEvents dispAPPLIFILL_PLUS As System.Windows.Forms.Label
+    Friend WithEvents LabelAPPLIFILL_PLUS As System.Windows.Forms.Label
+    Friend WithEvents APPLIFILL_PLUS As System.Windows.Forms.TextBox
+    Friend WithEvents Label203 As System.Windows.Forms.Label
+    Friend WithEvents Label213 As System.Windows.Forms.Label
+    Friend WithEvents APPLICHECK_DISPLAY As System.Windows.Forms.ComboBox
+    Friend WithEvents Label214 As System.Windows.Forms.Label
+    Friend WithEvents LabelPass As System.Windows.Forms.Label
+    Friend WithEvents APPLICHECK_PASS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label215 As System.Windows.Forms.Label
+    Friend WithEvents APPLICHECK_L1 As System.Windows.Forms.TextBox
+End Class

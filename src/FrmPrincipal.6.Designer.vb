@@ -1,0 +1,55 @@
+Partial Class FrmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DEF_DP As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents DEF_CAP As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents DEF_DIV As System.Windows.Forms.ComboBox
+    Friend WithEvents PanelRS485 As System.Windows.Forms.Panel
+    Friend WithEvents RS485_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents RS485_PAR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents RS485_PROT As System.Windows.Forms.ComboBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents RS485_BR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents RS485_DIR As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents RS485_FORMAT As System.Windows.Forms.ComboBox
+    Friend WithEvents RS485_TER As System.Windows.Forms.ComboBox
+    Friend WithEvents RS485_TASAT As System.Windows.Forms.ComboBox
+    Friend WithEvents PanelRS232 As System.Windows.Forms.Panel
+    Friend WithEvents RS232_TER As System.Windows.Forms.ComboBox
+    Friend WithEvents RS232_TASAT As System.Windows.Forms.ComboBox
+    Friend WithEvents RS232_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents RS232_PAR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label31 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents RS232_BR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents RS232_FOR As System.Windows.Forms.ComboBox
+    Friend WithEvents PanelSA As System.Windows.Forms.Panel
+    Friend WithEvents SA_FULL As System.Windows.Forms.TextBox
+    Friend WithEvents SA_MIN As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents SA_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents SA_ERROR As System.Windows.Forms.ComboBox
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents SA_OUT As System.Windows.Forms.ComboBox
+    Friend WithEvents SA_TWF As System.Windows.Forms.TextBox
+    Friend WithEvents SA_TWM As System.Windows.Forms.TextBox
+    Friend WithEvents PanelSD1 As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,52 @@
+Partial Class FrmPrincipal
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SD1_DELAY As System.Windows.Forms.TextBox
+    Friend WithEvents SD1_HYST As System.Windows.Forms.TextBox
+    Friend WithEvents SD1_BAND As System.Windows.Forms.TextBox
+    Friend WithEvents SD1_REL As System.Windows.Forms.ComboBox
+    Friend WithEvents SD1_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label49 As System.Windows.Forms.Label
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents SD1_DLOC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label47 As System.Windows.Forms.Label
+    Friend WithEvents SD1_TRIP As System.Windows.Forms.ComboBox
+    Friend WithEvents SD1_VL As System.Windows.Forms.TextBox
+    Friend WithEvents SD1_HOLD As System.Windows.Forms.TextBox
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label41 As System.Windows.Forms.Label
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents Label44 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents PanelED1 As System.Windows.Forms.Panel
+    Friend WithEvents ED1_FUN As System.Windows.Forms.ComboBox
+    Friend WithEvents ED1_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label53 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents PanelSD2 As System.Windows.Forms.Panel
+    Friend WithEvents SD2_DELAY As System.Windows.Forms.TextBox
+    Friend WithEvents SD2_HYST As System.Windows.Forms.TextBox
+    Friend WithEvents SD2_BAND As System.Windows.Forms.TextBox
+    Friend WithEvents SD2_REL As System.Windows.Forms.ComboBox
+    Friend WithEvents SD2_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents SD2_DLOC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents SD2_TRIP As System.Windows.Forms.ComboBox
+    Friend WithEvents SD2_VL As System.Windows.Forms.TextBox
+    Friend WithEvents SD2_HOLD As System.Windows.Forms.TextBox
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents PanelSD3 As System.Windows.Forms.Panel
+    Friend WithEvents SD3_DELAY As System.Windows.Forms.TextBox
+    Friend WithEvents SD3_HYST As System.Windows.Forms.TextBox
+    Friend WithEvents SD3_BAND As System.Windows.Forms.TextBox
+    Friend WithEvents SD3_REL As System.Windows.Forms.ComboBox
+    Friend WithEvents SD3_TYPE As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,61 @@
+Partial Class FrmPrincipal
+    Inherits System.Windows.Forms.Form
+
+
+    Friend WithEvents Label60 As System.Windows.Forms.Label
+    Friend WithEvents Label61 As System.Windows.Forms.Label
+    Friend WithEvents SD3_DLOC As System.Windows.Forms.ComboBox
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents SD3_TRIP As System.Windows.Forms.ComboBox
+    Friend WithEvents SD3_VL As System.Windows.Forms.TextBox
+    Friend WithEvents SD3_HOLD As System.Windows.Forms.TextBox
+    Friend WithEvents Label63 As System.Windows.Forms.Label
+    Friend WithEvents Label64 As System.Windows.Forms.Label
+    Friend WithEvents Label65 As System.Windows.Forms.Label
+    Friend WithEvents Label66 As System.Windows.Forms.Label
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents Label68 As System.Windows.Forms.Label
+    Friend WithEvents PanelED2 As System.Windows.Forms.Panel
+    Friend WithEvents ED2_FUN As System.Windows.Forms.ComboBox
+    Friend WithEvents ED2_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label69 As System.Windows.Forms.Label
+    Friend WithEvents Label70 As System.Windows.Forms.Label
+    Friend WithEvents PanelED3 As System.Windows.Forms.Panel
+    Friend WithEvents ED3_FUN As System.Windows.Forms.ComboBox
+    Friend WithEvents ED3_TYPE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label71 As System.Windows.Forms.Label
+    Friend WithEvents Label72 As System.Windows.Forms.Label
+    Friend WithEvents OpenFile As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Label73 As System.Windows.Forms.Label
+    Friend WithEvents DEF_UNDERL As System.Windows.Forms.ComboBox
+    Friend WithEvents butModBus As System.Windows.Forms.Button
+    Friend WithEvents SmrnControl1 As SMRN.SMRNControl
+    Friend WithEvents butLeer As System.Windows.Forms.Button
+    Friend WithEvents TimerDisplay As System.Windows.Forms.Timer
+    Friend WithEvents lVER As System.Windows.Forms.Label
+    Friend WithEvents lSNR As System.Windows.Forms.Label
+    Friend WithEvents butUpload As System.Windows.Forms.Button
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents OPT_PERIOD As System.Windows.Forms.ComboBox
+    Friend WithEvents picConexion As System.Windows.Forms.PictureBox
+    Friend WithEvents lStatus As System.Windows.Forms.Label
+    Friend WithEvents lInfo As System.Windows.Forms.Label
+    Friend WithEvents PanelCAL1 As System.Windows.Forms.Panel
+    Friend WithEvents PanelCAL2 As System.Windows.Forms.Panel
+    Friend WithEvents CAL1_LINI As System.Windows.Forms.TextBox
+    Friend WithEvents Label76 As System.Windows.Forms.Label
+    Friend WithEvents CAL1_LINC As System.Windows.Forms.TextBox
+    Friend WithEvents Label77 As System.Windows.Forms.Label
+    Friend WithEvents CAL1_SPAN As System.Windows.Forms.TextBox
+    Friend WithEvents Label75 As System.Windows.Forms.Label
+    Friend WithEvents CAL1_ZERO As System.Windows.Forms.TextBox
+    Friend WithEvents Label74 As System.Windows.Forms.Label
+    Friend WithEvents Label78 As System.Windows.Forms.Label
+    Friend WithEvents CAL1_LIN As System.Windows.Forms.ComboBox
+    Friend WithEvents CAL1_DEADLOAD As System.Windows.Forms.TextBox
+    Friend WithEvents Label79 As System.Windows.Forms.Label
+    Friend WithEvents CAL1_LSN As System.Windows.Forms.TextBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents CAL1_LNO As System.Windows.Forms.TextBox
+End Class
