@@ -104,11 +104,8 @@ Public Class FormAccesoManual
         GlobalSerialPort.DataBits = 8
         GlobalSerialPort.StopBits = StopBits.One
         GlobalSerialPort.WriteBufferSize = 512
-        ' A threshold of 1 raises DataReceived for every byte that arrives.
-        GlobalSerialPort.ReceivedBytesThreshold = 1
         ' Code page 1252 is single-byte, so each received byte maps to exactly one character.
         GlobalSerialPort.Encoding = System.Text.Encoding.GetEncoding(1252)
-        GlobalSerialPort.DiscardNull = False
 
         'Buscar puertos disponibles
         Dim ListaPortsDisponibles() As String = SerialPort.GetPortNames
@@ -121,9 +118,31 @@ Public Class FormAccesoManual
             If IsNumeric(StrNumCom) Then
                 NumCOM = CInt(StrNumCom)
                 ' Entry n of listaPuertos becomes True when COMn exists, e.g. COM12 sets item 12.
-                listaPuertos.Item(NumCOM) = True
+                listaPuertos(NumCOM) = True
             End If
         Next z
+
+        ' Mono never raises DataReceived, so there a background thread hands the arriving bytes
+        ' to the same handler.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            Dim lector As New Thread(AddressOf LeerPuertoMono)
+            lector.IsBackground = True
+            lector.Start()
+        End If
+    End Sub
+
+    Private Sub LeerPuertoMono()
+        Do Until IsDisposed
+            Try
+                If SerialPort1.IsOpen AndAlso SerialPort1.BytesToRead > 0 Then
+                    SerialPort1_DataReceived(SerialPort1, Nothing)
+                Else
+                    Thread.Sleep(1)
+                End If
+            Catch ex As Exception
+                Thread.Sleep(1)
+            End Try
+        Loop
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSalir.Click
@@ -392,6 +411,27 @@ Public Class FormAccesoManual
         Catch ex As Exception
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Turns the pseudo-binary reply in BufRxRAW (&amp;H82, each byte as &amp;HC0 Or high nibble and
+    ''' &amp;HC0 Or low nibble, &amp;H8D) back into the plain reply in BufRx (STX, bytes, CR), the
+    ''' inverse of SendPeudoBinFormatFrame. False when the frame is not well formed.
+    ''' </summary>
+    Private Function DecodeRxCodedFrameKinetis(ByVal NumBytes As Integer) As Boolean
+        Dim inicio As Integer = Array.IndexOf(BufRxRAW, CByte(&H82), 0, NumBytes)
+        Dim fin As Integer = Array.IndexOf(BufRxRAW, CByte(&H8D), inicio + 1, NumBytes - inicio - 1)
+        If inicio < 0 Or fin < 0 Or (fin - inicio - 1) Mod 2 <> 0 Then Return False
+
+        Dim n As Integer = 1
+        BufRx(0) = 2
+        For i As Integer = inicio + 1 To fin - 2 Step 2
+            If (BufRxRAW(i) And &HF0) <> &HC0 Or (BufRxRAW(i + 1) And &HF0) <> &HC0 Then Return False
+            BufRx(n) = ((BufRxRAW(i) And &HF) << 4) Or (BufRxRAW(i + 1) And &HF)
+            n += 1
+        Next
+        BufRx(n) = 13
+        Return True
+    End Function
 
     Private Sub SerialPort1_ErrorReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialErrorReceivedEventArgs) Handles SerialPort1.ErrorReceived
         ' A line error resets the counter, which discards any partly received frame.

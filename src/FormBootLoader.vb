@@ -152,7 +152,7 @@ Public Class FormBootLoader
         ' entry matching the saved PuertoBL is checked and selected.
         For index = 1 To 100
 
-            If listaPuertos.Item(index) Then
+            If listaPuertos(index) Then
                 Dim tstipPuerto As New ToolStripMenuItem("COM " & index, Nothing, AddressOf GestionClickSeleccionPuerto)
                 PuertoSerieToolStripMenuItem.DropDownItems.Add(tstipPuerto)
 
@@ -289,9 +289,7 @@ Public Class FormBootLoader
         GlobalSerialPort.DataBits = 8
         GlobalSerialPort.StopBits = StopBits.One
         GlobalSerialPort.WriteBufferSize = 512
-        GlobalSerialPort.ReceivedBytesThreshold = 1
         GlobalSerialPort.Encoding = System.Text.Encoding.GetEncoding(1252)
-        GlobalSerialPort.DiscardNull = False
         GlobalSerialPort.Open()
 
         ' A nonzero RemoteSNRSelected means a remote device was chosen. The PIN and calibration
@@ -644,11 +642,9 @@ Public Class FormBootLoader
         PuertoSerie.DataBits = 8
         PuertoSerie.StopBits = StopBits.One
         PuertoSerie.WriteBufferSize = 512
-        PuertoSerie.ReceivedBytesThreshold = 1
         ' Code page 1252 is a single-byte encoding, so string writes put out one byte per
         ' character.
         PuertoSerie.Encoding = System.Text.Encoding.GetEncoding(1252)
-        PuertoSerie.DiscardNull = False
 
         If txtArchivo.Text = "" Then
             MsgBox(My.Resources.textos.SeleccionaArchivoValido, MsgBoxStyle.Critical)
@@ -774,7 +770,7 @@ Public Class FormBootLoader
                     Exit Sub
                 Else
 
-                    bResult = VerifyDataWrited(PuertoSerie, Fitxer, offsetInicial, addressInicial, BytesTotalesAGrabar)
+                    bResult = VerifyDataWrited(PuertoSerie, Fitxer, OffSetFirmw + offsetInicial, addressInicial, BytesTotalesAGrabar)
 
                     If bResult <> 1 Then
                         txtInfo.Text &= (My.Resources.textos.VerifError + vbCrLf)
@@ -858,7 +854,7 @@ Public Class FormBootLoader
                 Exit Sub
             Else
 
-                bResult = VerifyDataWrited2(PuertoSerie, Fitxer, addressFinal, 0, BytesAGrabar)
+                bResult = VerifyDataWrited2(PuertoSerie, Fitxer, addressFinal, OffSetFirmw + 0, BytesAGrabar)
 
                 If bResult <> 1 Then
                     txtInfo.Text &= (My.Resources.textos.VerifError + vbCrLf)
@@ -914,7 +910,7 @@ Public Class FormBootLoader
                 Exit Sub
             End If
 
-            bResult = VerifyDataWrited(PuertoSerie, Fitxer, 0, addressInicial2, CLng(1024))
+            bResult = VerifyDataWrited(PuertoSerie, Fitxer, OffSetFirmw + 0, addressInicial2, CLng(1024))
             If bResult <> 1 Then
                 txtInfo.Text &= (My.Resources.textos.VerifError + vbCrLf)
                 MsgBox(GetVerificationErrorText(bResult), MsgBoxStyle.Critical)
@@ -945,7 +941,7 @@ Public Class FormBootLoader
                 Exit Sub
             Else
                 txtInfo.Text = EscribiendoFlash + "(" + Str(bBinariSize) + "/" + Str(bBinariSize) + ")"
-                bResult = VerifyDataWrited(PuertoSerie, Fitxer, 1040, addressInici3, BytesRest)
+                bResult = VerifyDataWrited(PuertoSerie, Fitxer, OffSetFirmw + 1040, addressInici3, BytesRest)
                 If bResult <> 1 Then
                     txtInfo.Text &= vbCrLf & My.Resources.textos.VerifError + vbCrLf
                     MsgBox(GetVerificationErrorText(bResult), MsgBoxStyle.Critical)
@@ -1170,6 +1166,61 @@ FinalizarFirmware:
 
         GetSWFunctionsInfo = buffer(0)
 
+    End Function
+
+    ''' <summary>
+    ''' Looks through the file, in steps of 4 bytes, for the image whose hardware mark at
+    ''' offset + &amp;H418 is HardId. The image runs to the next image's mark or to the end of the
+    ''' file. Returns False when the file holds no such image.
+    ''' </summary>
+    Public Function SearchFirmware(ByVal fs As FileStream, ByVal HardId As String, ByRef offset As Long, ByRef size As Long) As Boolean
+        Dim datos(CInt(fs.Length) - 1) As Byte
+        Dim pos As Long, siguiente As Long
+
+        fs.Seek(0, SeekOrigin.Begin)
+        fs.Read(datos, 0, datos.Length)
+        For pos = 0 To datos.Length - &H41C Step 4
+            If System.Text.Encoding.ASCII.GetString(datos, pos + &H418, 4) = HardId Then
+                offset = pos
+                size = datos.Length - pos
+                For siguiente = pos + 4 To datos.Length - &H41C Step 4
+                    Dim marca As String = System.Text.Encoding.ASCII.GetString(datos, siguiente + &H418, 4)
+                    If marca = HW_Id_4DigitDCELL_SWIFT Or marca = HW_Id_4DigitDCELL_SWIFT_GD Then
+                        size = siguiente - pos
+                        Exit For
+                    End If
+                Next
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' True when the file holds a Kinetis or GD image that InfoArchivo accepts and whose length is
+    ''' a multiple of 4. With bMensajes the reason for a refusal is shown.
+    ''' </summary>
+    Private Function TestArchivoFirmware(ByVal Archivo As String, ByVal bMensajes As Boolean) As Boolean
+        Dim offset As Long, size As Long
+        Dim equipo As TIPO_EQUIPO = TIPO_EQUIPO.SWIFT_KINETIS
+        Dim Fitxer As New FileStream(Archivo, System.IO.FileMode.Open, FileAccess.Read)
+        Dim encontrado As Boolean = SearchFirmware(Fitxer, HW_Id_4DigitDCELL_SWIFT, offset, size)
+
+        If Not encontrado Then
+            equipo = TIPO_EQUIPO.SWIFT_GD
+            encontrado = SearchFirmware(Fitxer, HW_Id_4DigitDCELL_SWIFT_GD, offset, size)
+        End If
+        Fitxer.Close()
+
+        If Not encontrado Then
+            If bMensajes Then MsgBox(My.Resources.textos.CompatibleIndicator, MsgBoxStyle.Critical)
+            Return False
+        End If
+        If size Mod 4 <> 0 Then
+            If bMensajes Then MsgBox(My.Resources.textos.ErrorFichero, MsgBoxStyle.Critical)
+            Return False
+        End If
+        Return InfoArchivo(offset, equipo)
     End Function
 
 #End Region
@@ -1917,7 +1968,7 @@ EnviarDatosError:
     ''' carries the checksum as the low nibbles of BufRx(2..5); for example, nibbles 1, 2, 3, 4 give
     ''' &amp;H1234.
     ''' </summary>
-    Public Function ReadFlashBlockChecksum(ByRef PuertoSerie As SerialPort, ByVal Initial_adr As Long, ByVal End_adr As Long, ByVal check_recibido As Long) As Byte
+    Public Function ReadFlashBlockChecksum(ByRef PuertoSerie As SerialPort, ByVal Initial_adr As Long, ByVal End_adr As Long, ByRef check_recibido As Long) As Byte
         Dim iError As Byte
         iError = ucSendCommand2(PuertoSerie, "C", Initial_adr, 0, 5, 500, True, PseudoBinFormat)
         If iError <> 1 Then
@@ -1982,7 +2033,7 @@ EnviarDatosError:
     End Function
 
     'EXPERIMENTAL
-    Public Function ReadFileBinBlockChecksum(ByVal fs As FileStream, ByVal Initial_adr As Long, ByVal End_adr As Long, ByVal check_fichero As Long) As Boolean
+    Public Function ReadFileBinBlockChecksum(ByVal fs As FileStream, ByVal Initial_adr As Long, ByVal End_adr As Long, ByRef check_fichero As Long) As Boolean
         ' Past the end of the file, ReadByte returns -1. That value cannot convert to Byte, so the
         ' read lands in error_lectura and False is returned.
         On Error GoTo error_lectura
@@ -2235,9 +2286,7 @@ error_lectura:
         PuertoSerie.DataBits = 8
         PuertoSerie.StopBits = StopBits.One
         PuertoSerie.WriteBufferSize = 512
-        PuertoSerie.ReceivedBytesThreshold = 1
         PuertoSerie.Encoding = System.Text.Encoding.GetEncoding(1252)
-        PuertoSerie.DiscardNull = False
 
         resp = ReadExtraInfo(PuertoSerie, Bus, snr)
 

@@ -6,7 +6,6 @@ Partial Public Class FrmPrincipal
 #Region "Variables y Constantes"
 
 
-    Private Const Caja_X2 As Single = -5.2F ' margen derecho de impresión
 
 #End Region
 

@@ -5,7 +5,6 @@ Partial Public Class FrmPrincipal
 
 #Region "COSAS DE IMPRESION"
 
-    Private Const Caja_X2 As Single = -5.2F
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 

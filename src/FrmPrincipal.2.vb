@@ -344,7 +344,7 @@ Partial Public Class FrmPrincipal
 
     Private Sub ChangeLanguage_frmPrincipal(ByVal lang As String)
 
-        Dim resources As New ComponentResourceManager(GetType(FormAccesoManual))
+        Dim resources As New ComponentResourceManager(GetType(FrmPrincipal))
 
 
         For Each cont As Control In Me.Controls
@@ -355,7 +355,7 @@ Partial Public Class FrmPrincipal
 
     Private Sub CambiaControles_frmPrincipal(ByVal cont As Control, ByVal lang As String)
 
-        Dim resources As New ComponentResourceManager(GetType(FormAccesoManual))
+        Dim resources As New ComponentResourceManager(GetType(FrmPrincipal))
         ' Resources are applied by control name, and the recursion reaches controls inside
         ' containers.
         resources.ApplyResources(cont, cont.Name, New CultureInfo(lang))

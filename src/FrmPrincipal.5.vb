@@ -24,7 +24,7 @@ Partial Public Class FrmPrincipal
                     nStatus = SmrnControl1.MbReadInputRegs(114, m_StartReg, m_NumRegs, SegmentosOnline)
                     If nStatus = SMRNControl.MB_STATUS.OK Then
                         bNuevaLecturaOnline = True
-                        If q > 0 Then
+                        If q > 0 Or enStConnexio <> EstadoConexion.ST_CON_CONECTADO Then
                             q = 0
                             MuestraConexionOK()
                         End If

@@ -342,16 +342,15 @@ Partial Public Class FrmPrincipal
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
-
+        SeleccionaNuevoIdioma_frmPrincipal("en")
     End Sub
 
     Private Sub ToolStripMenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
-
-
+        SeleccionaNuevoIdioma_frmPrincipal("es-ES")
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
-
+        SeleccionaNuevoIdioma_frmPrincipal("zh-Hans")
     End Sub
 
     ''' <summary>

@@ -12,10 +12,10 @@ Partial Public Class FrmPrincipal
     ''' and arrays, False for Boolean, and zero for numbers.
     ''' </summary>
     Private et As Double
-    Private colorCambios As Color
-    Private colorNoCambios As Color
-    Private colorError As Color    'Para poner el Control en gris al poner las condiciones para Calibrar.
-    Private colorErrorLectura As Color 'Para poner el TextBox en color ROJO si el valor no se ha podido leer del equipo.
+    Private colorCambios As Color = Color.Yellow
+    Private colorNoCambios As Color = SystemColors.Window
+    Private colorError As Color = Color.LightGray    'Para poner el Control en gris al poner las condiciones para Calibrar.
+    Private colorErrorLectura As Color = Color.Red 'Para poner el TextBox en color ROJO si el valor no se ha podido leer del equipo.
     Private Const retrasoTimer As Integer = 1000 'ms de espera LUZ ROJA
     ''' <summary>
     ''' Five times shorter than retrasoTimer: 1000 / 200 = 5.
@@ -52,11 +52,10 @@ Partial Public Class FrmPrincipal
     Private UltimoNumSerieValido As String
     Private ResultadoComparacion As Boolean
     ''' <summary>
-    ''' Not created here, so it is Nothing until assigned. Dictionary.Add throws on a key that is
-    ''' already present and the indexer throws on a missing key, while assigning through the indexer
-    ''' overwrites an existing entry.
+    ''' Dictionary.Add throws on a key that is already present and the indexer throws on a missing
+    ''' key, while assigning through the indexer overwrites an existing entry.
     ''' </summary>
-    Private ListaValoresTextBox As Dictionary(Of String, String)
+    Private ListaValoresTextBox As New Dictionary(Of String, String)
     Private LastControlTB As TextBox
     Private bEscrituraEnEquipo As Boolean
     Private bEquipoProtegidoCALS_SW As Boolean    'protegido por la cal_switch = 1
@@ -67,13 +66,12 @@ Partial Public Class FrmPrincipal
     Private AllOK As Boolean
     Private NombreFicheroActual As String
     ''' <summary>
-    ''' The four ComboBox arrays are Nothing until assigned, and their lengths are set wherever they
-    ''' are filled, not here.
+    ''' The relay and input combos of the dosage and checkweigher applications, filled in Load.
     ''' </summary>
-    Private DosiReles() As ComboBox
-    Private DosiInputs() As ComboBox
-    Private ChecwheigherReles() As ComboBox
-    Private ChecwheigherInputs() As ComboBox
+    Private DosiReles(DOSING_MAX_RELAY) As ComboBox
+    Private DosiInputs(DOSING_MAX_INPUT) As ComboBox
+    Private ChecwheigherReles(CHECKWEIGHER_NUM_RELAY - 1) As ComboBox
+    Private ChecwheigherInputs(CHECKWEIGHER_NUM_INPUT - 1) As ComboBox
 #Region "Variables modbus"
 
     ''' <summary>
@@ -149,7 +147,7 @@ Partial Public Class FrmPrincipal
     ''' A List does not reject duplicates, and Contains scans it item by item, so each check costs
     ''' one pass over the nodes already recorded.
     ''' </summary>
-    Private NodosImpresos As List(Of String)    'Para saber que ya he impreso las varible de ese nodo.
+    Private NodosImpresos As New List(Of String)    'Para saber que ya he impreso las varible de ese nodo.
     Private Const Caja_X2 As Single = -5.2 'OJO NUMERO NEGATIVO
     Private Const EspacioTituloCourier As Single = 3.5
 #Region "Form Designer Code"

@@ -41,9 +41,7 @@ Module RemoteFunctions
             PuertoSerie.DataBits = 8
             PuertoSerie.StopBits = IO.Ports.StopBits.One
             PuertoSerie.WriteBufferSize = 2048  'Default = 512
-            PuertoSerie.ReceivedBytesThreshold = 1
             PuertoSerie.Encoding = System.Text.Encoding.GetEncoding(1252)
-            PuertoSerie.DiscardNull = False
             PuertoSerie.DtrEnable = False
             PuertoSerie.RtsEnable = False
             PuertoSerie.Handshake = System.IO.Ports.Handshake.None
@@ -305,9 +303,7 @@ Module RemoteFunctions
         PuertoSerie.DataBits = 8
         PuertoSerie.StopBits = IO.Ports.StopBits.One
         PuertoSerie.WriteBufferSize = 512  'Default = 512
-        PuertoSerie.ReceivedBytesThreshold = 1
         PuertoSerie.Encoding = System.Text.Encoding.GetEncoding(1252)
-        PuertoSerie.DiscardNull = False
 
         PuertoSerie.Open()
         PuertoSerie.DiscardInBuffer()  'Clear the Serialport buffer
@@ -584,9 +580,7 @@ Module RemoteFunctions
         PuertoSerie.DataBits = 8
         PuertoSerie.StopBits = System.IO.Ports.StopBits.One
         PuertoSerie.WriteBufferSize = 512  'Default = 512
-        PuertoSerie.ReceivedBytesThreshold = 1
         PuertoSerie.Encoding = System.Text.Encoding.GetEncoding(1252)
-        PuertoSerie.DiscardNull = False
 
     End Sub
 

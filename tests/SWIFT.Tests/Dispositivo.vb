@@ -1,0 +1,27 @@
+Imports System.IO
+Imports SwiftDevice
+
+''' <summary>
+''' The indicator's stand-in, run in this process on the pseudo-terminal that stubs/with-device.sh
+''' made; the program opens the other end as "COM1" from the same folder.
+''' </summary>
+Public Module Dispositivo
+
+    Private m_Equipo As Indicator
+
+    ''' <summary>The stand-in, restored to its initial state.</summary>
+    Public Function Equipo() As Indicator
+        If m_Equipo Is Nothing Then
+            Dim pty As String = Environment.GetEnvironmentVariable("SWIFT_DEVICE_PTY")
+            Assert.False(String.IsNullOrEmpty(pty), "run the tests through stubs/with-device.sh")
+            Environment.CurrentDirectory = Path.GetDirectoryName(pty)
+            m_Equipo = New Indicator
+            m_Equipo.Start(pty)
+        End If
+        m_Equipo.Reset()
+        SWIFT.My.MySettings.Default.Puerto = "1"
+        SWIFT.My.MySettings.Default.PuertoBL = "1"
+        Return m_Equipo
+    End Function
+
+End Module

@@ -1,0 +1,91 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs the tests' form code on one UI thread with its message loop, as the program runs, and
+''' answers what the program opens while a test waits: message boxes (their texts are kept in
+''' Mensajes) and the forms a test asked for with CuandoAbra.
+''' </summary>
+Public Module Ui
+
+    Public ReadOnly Mensajes As New List(Of String)
+    ''' <summary>The button a message box is answered with.</summary>
+    Public Respuesta As DialogResult = DialogResult.OK
+
+    Private Marshal As Form
+    Private ReadOnly Manejadores As New List(Of Func(Of Form, Boolean))
+
+    Private Sub Iniciar()
+        If Marshal IsNot Nothing Then Return
+        Dim listo As New ManualResetEvent(False)
+        Dim hilo As New Thread(
+            Sub()
+                Marshal = New Form
+                Dim h As IntPtr = Marshal.Handle
+                Dim reloj As New Windows.Forms.Timer With {.Interval = 50}
+                AddHandler reloj.Tick, AddressOf Revisar
+                reloj.Start()
+                listo.Set()
+                Application.Run()
+            End Sub)
+        hilo.IsBackground = True
+        hilo.SetApartmentState(ApartmentState.STA)
+        hilo.Start()
+        listo.WaitOne()
+    End Sub
+
+    ''' <summary>Runs accion on the UI thread and waits for it, modal dialogs included.</summary>
+    Public Sub Run(ByVal accion As Action)
+        Iniciar()
+        Dim fallo As Exception = Nothing
+        Marshal.Invoke(New MethodInvoker(
+            Sub()
+                Try
+                    Mensajes.Clear()
+                    Respuesta = DialogResult.OK
+                    accion()
+                Catch ex As Exception
+                    fallo = ex
+                Finally
+                    Manejadores.Clear()
+                End Try
+            End Sub))
+        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString(), fallo)
+    End Sub
+
+    ''' <summary>The next form of type T that shows is handed to accion, once.</summary>
+    Public Sub CuandoAbra(Of T As Form)(ByVal accion As Action(Of T))
+        Manejadores.Add(Function(f As Form)
+                            If Not TypeOf f Is T Then Return False
+                            accion(DirectCast(f, T))
+                            Return True
+                        End Function)
+    End Sub
+
+    ''' <summary>Lets the UI thread run its messages and timers for ms milliseconds.</summary>
+    Public Sub Esperar(ByVal ms As Integer)
+        Dim fin As Integer = Environment.TickCount + ms
+        While Environment.TickCount < fin
+            Application.DoEvents()
+            Thread.Sleep(5)
+        End While
+    End Sub
+
+    Private Sub Revisar(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                Dim campo As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Mensajes.Add(If(campo Is Nothing, f.Text, CStr(campo.GetValue(f))))
+                f.DialogResult = Respuesta
+                Continue For
+            End If
+            For Each m As Func(Of Form, Boolean) In Manejadores.ToList()
+                Manejadores.Remove(m)
+                If m(f) Then Exit For
+                Manejadores.Add(m)
+            Next
+        Next
+    End Sub
+
+End Module
