@@ -85,6 +85,15 @@ Partial Public Class FrmPrincipal
 
         arbol.DrawMode = TreeViewDrawMode.OwnerDrawText
 
+        ' Mono does not read the Name of a tree node from the resources; each node carries it in
+        ' its Tag as well.
+        For Each n As TreeNode In arbol.Nodes
+            If n.Name = "" Then n.Name = CStr(n.Tag)
+            For Each c As TreeNode In n.Nodes
+                If c.Name = "" Then c.Name = CStr(c.Tag)
+            Next
+        Next
+
         ' Columnas must be 2, 3 or 4. Empty, non-numeric or out-of-range values such as "5" are
         ' reset to "2", and then no column menu item is checked here.
         If My.Settings.Columnas = "" Or Not IsNumeric(My.Settings.Columnas) Then

@@ -13,7 +13,7 @@ Public Module Ui
     Public Respuesta As DialogResult = DialogResult.OK
 
     Private Marshal As Form
-    Private ReadOnly Manejadores As New List(Of Func(Of Form, Boolean))
+    Private ReadOnly Manejadores As New List(Of KeyValuePair(Of Type, Action(Of Form)))
 
     Private Sub Iniciar()
         If Marshal IsNot Nothing Then Return
@@ -55,11 +55,7 @@ Public Module Ui
 
     ''' <summary>The next form of type T that shows is handed to accion, once.</summary>
     Public Sub CuandoAbra(Of T As Form)(ByVal accion As Action(Of T))
-        Manejadores.Add(Function(f As Form)
-                            If Not TypeOf f Is T Then Return False
-                            accion(DirectCast(f, T))
-                            Return True
-                        End Function)
+        Manejadores.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) accion(DirectCast(f, T))))
     End Sub
 
     ''' <summary>Lets the UI thread run its messages and timers for ms milliseconds.</summary>
@@ -80,11 +76,13 @@ Public Module Ui
                 f.DialogResult = Respuesta
                 Continue For
             End If
-            For Each m As Func(Of Form, Boolean) In Manejadores.ToList()
+            ' The handler runs from the message loop, not inside this Tick, so that the dialogs it
+            ' opens are answered too.
+            Dim m As KeyValuePair(Of Type, Action(Of Form)) = Manejadores.FirstOrDefault(Function(x) x.Key.IsInstanceOfType(f))
+            If m.Value IsNot Nothing Then
                 Manejadores.Remove(m)
-                If m(f) Then Exit For
-                Manejadores.Add(m)
-            Next
+                Marshal.BeginInvoke(m.Value, f)
+            End If
         Next
     End Sub
 
