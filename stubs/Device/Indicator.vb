@@ -391,13 +391,15 @@ Public Class Indicator
                 Next
                 r = New Byte(8) {}
                 For i = 0 To 3 : r(2 + i) = CByte(&H30 + ((sum >> (12 - 4 * i)) And 15)) : Next
-            Case "D"c
+            Case "D"c   ' bus address, then the serial number as BCD (12345678 -> 12 34 56 78)
                 r = New Byte(9) {}
                 r(2) = CByte(BusAddress)
-                SnrBytes().CopyTo(r, 3)
+                For i = 0 To 3 : r(3 + i) = CByte(Convert.ToInt32(Snr.ToString("D8").Substring(2 * i, 2), 16)) : Next
             Case "S"c
                 BootMode = False
-            Case "M"c
+            Case "M"c   ' move count 2 KB blocks from sector (arg And &HFFFF) to the start of flash
+                Dim src = SectorStart(CInt(arg And &HFFFF))
+                Array.Copy(Flash, src, Flash, 0, Math.Min(count * 2048L, Flash.Length - src))
             Case Else
                 Return Finish(r, False, pseudo)
         End Select
