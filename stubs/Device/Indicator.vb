@@ -223,9 +223,8 @@ Public Class Indicator
             Case 127  ' online view
                 ok = Holding(1001) = &H5B5A
                 Online = ok
-            Case 129  ' key pressed in the online view
+            Case 129  ' key pressed in the online view; EXIT, PRINT and F leave the weight display as it is
                 Select Case Holding(1002)
-                    Case 1 : Online = False
                     Case 2 : ZeroKey += Weight(1) + Tare : Tare = 0
                     Case 3 : Tare += Weight(1)
                 End Select
