@@ -107,9 +107,9 @@ Partial Public Class FrmPrincipal
         Dim iNum As Integer
         Dim bStandar As Boolean = False
 
-        If Name.Length = 12 Then
-            If Mid(Name, 1, 9) = "solvorix-prt-" Then
-                iNum = Val(Mid(Name, 10, 3))
+        If Name.Length = 16 Then
+            If Mid(Name, 1, 13) = "solvorix-prt-" Then
+                iNum = Val(Mid(Name, 14, 3))
                 ' iNum stays 0 unless a standard number between 1 and 254 was read.
                 If ((iNum > 0) And (iNum <= 254)) Then bStandar = True
             End If

@@ -424,6 +424,8 @@ Partial Public Class FrmPrincipal
             butReconectar.Visible = False
             butUpload.Visible = True
             butLeer.Visible = True
+            cmbOptUpload.Visible = True
+            lOptUpload.Visible = True
             butDesconectar.Visible = True
             butTestOnline.Visible = True
 

@@ -173,6 +173,9 @@ Public Class Indicator
             If fn = 6 Then n = 1
             If n < 1 OrElse n > 125 OrElse (fn = 16 AndAlso (n > 123 OrElse f(6) <> 2 * n)) Then Return WithCrc(New Byte() {slave, fn Or &H80, 3})
             If a + n > 10000 Then Return WithCrc(New Byte() {slave, fn Or &H80, 2})
+            ' Definition and calibration (1199-1263) are refused unless 999 says writable (bit 0
+            ' set, bit 2 clear).
+            If fn <> 3 AndAlso fn <> 4 AndAlso a <= 1263 AndAlso a + n > 1199 AndAlso (Input(999) And 5) <> 1 Then Return WithCrc(New Byte() {slave, fn Or &H80, 4})
             If fn = 3 Or fn = 4 Then
                 UpdateReadings()
                 Dim regs = If(fn = 3, Holding, Input)

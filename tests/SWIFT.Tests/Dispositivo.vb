@@ -18,6 +18,8 @@ Public Module Dispositivo
             m_Equipo = New Indicator
             m_Equipo.Start(pty)
         End If
+        ' A form closed by the previous test may still be sending the device its reset.
+        Threading.Thread.Sleep(300)
         m_Equipo.Reset()
         SWIFT.My.MySettings.Default.Puerto = "1"
         SWIFT.My.MySettings.Default.PuertoBL = "1"
