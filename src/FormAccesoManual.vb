@@ -242,19 +242,20 @@ Public Class FormAccesoManual
 
     Public Sub CreacionFormPrincipal()
         SetForm(Nothing)
-        ' Invoke is synchronous, so Cargado is set only after the form exists.
+        ' EndInvoke waits for the UI thread, so Cargado is set only after the form exists.
         Cargado = True
     End Sub
     Delegate Sub SetTextCallback(ByVal fr As FrmPrincipal)
 
     ''' <summary>
     ''' FrmPrincipal must be created on the UI thread, so calls from the worker thread are
-    ''' marshalled with Invoke.
+    ''' marshalled. While Load still runs, Mono answers InvokeRequired False on any thread (and
+    ''' Invoke then runs in place), so the worker is recognised as Proceso and the call is posted.
     ''' </summary>
     Private Sub SetForm(ByVal fr As FrmPrincipal)
-        If Me.InvokeRequired Then
+        If Thread.CurrentThread Is Proceso Then
             Dim d As New SetTextCallback(AddressOf SetForm)
-            Me.Invoke(d, New Object() {fr})
+            Me.EndInvoke(Me.BeginInvoke(d, New Object() {fr}))
         Else
             ' The resources loaded by FrmPrincipal's constructor follow the current UI culture, so
             ' the saved language is set first.

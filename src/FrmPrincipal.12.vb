@@ -136,7 +136,7 @@ Partial Public Class FrmPrincipal
         Dim Wabs As Single = CSng(27 + (35 * columna) + IIf(EsLabel, 0, 3))
         Dim ip As String = ETHERNETIP_IP1.Text & "." & ETHERNETIP_IP2.Text & "." & ETHERNETIP_IP3.Text & "." & ETHERNETIP_IP4.Text
         e.Graphics.DrawString(ip, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 35, HAbs + EspacioTituloCourier))
-        ip = ETHERNETIP_MASK1.Text & "." & ETHERNETIP_MASK3.Text & "." & ETHERNETIP_MASK3.Text & "." & ETHERNETIP_MASK4.Text
+        ip = ETHERNETIP_MASK1.Text & "." & ETHERNETIP_MASK2.Text & "." & ETHERNETIP_MASK3.Text & "." & ETHERNETIP_MASK4.Text
         e.Graphics.DrawString(ip, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 70, HAbs + EspacioTituloCourier))
     End Sub
 #Region "Calibraciones (GENERICO)"

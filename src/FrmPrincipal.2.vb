@@ -178,6 +178,9 @@ Partial Public Class FrmPrincipal
         Desconexion()
 
         grpDatos.Text = arbol.Nodes("NodoDEF").Text
+        ' The panel shown first is also the tree's current node, which the Columnas items lay out
+        ' again.
+        arbol.SelectedNode = arbol.Nodes("NodoDEF")
 
         PanelDEF.Visible = True
         PanelOPT.Visible = False
@@ -539,14 +542,13 @@ Partial Public Class FrmPrincipal
                 Exit Sub
             End If
 
+            ' SetControles stores combo values as "index-text". Only the index part is used to
+            ' select the DP entry.
+            ValorDPfichero = Pis(archivo.getParametro("DEF", "DP"), 1, "-")
             If Not IsNumeric(ValorDPfichero) Then
                 MsgBox(textos.ErrorFichero + vbCrLf + "DEF" & " - " & "DP", MsgBoxStyle.Exclamation, textos.AtenciónError)
                 Exit Sub
             End If
-
-            ' SetControles stores combo values as "index-text". Only the index part is used to
-            ' select the DP entry.
-            ValorDPfichero = Pis(archivo.getParametro("DEF", "DP"), 1, "-")
             DEF_DP.SelectedIndex = Val(ValorDPfichero)
 
 

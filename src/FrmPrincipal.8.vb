@@ -343,14 +343,17 @@ Partial Public Class FrmPrincipal
 
     Private Sub ToolStripMenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
         SeleccionaNuevoIdioma_frmPrincipal("en")
+        CambioNodo(Me.arbol.SelectedNode)
     End Sub
 
     Private Sub ToolStripMenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         SeleccionaNuevoIdioma_frmPrincipal("es-ES")
+        CambioNodo(Me.arbol.SelectedNode)
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
         SeleccionaNuevoIdioma_frmPrincipal("zh-Hans")
+        CambioNodo(Me.arbol.SelectedNode)
     End Sub
 
     ''' <summary>

@@ -25,6 +25,8 @@ Public Module Impresion
         'Debería comprobar con el valida que printsettings tiene sentido. 
         'Si se le pasa una impresora de red ausente se produce 
         'una excepcion al preguntar por duplex
+        ' Mono leaves PrintableArea empty; the area then keeps its last values (A4 at first).
+        If elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.IsEmpty Then Exit Sub
         If elPrintDocument.DefaultPageSettings.Landscape Then 'Orientación Horizontal
             Orientacion = eOrientacion.Horizontal
             'Corrijo el area imprimible, voy dejando siempre un margen de 0.05 cent de milimtro 
