@@ -37,7 +37,7 @@ Public Class Indicator
     Private WriteAddr, LastAddr, SumStart As Long
     Private LastSeq As Integer
     Private Writing As Boolean
-    Private Port As FileStream
+    Private Port, Entrada As FileStream
     Private ReadOnly Pending As New List(Of Byte)
     Private LastRx As Integer
 
@@ -82,7 +82,10 @@ Public Class Indicator
 
     ''' <summary>Opens the pty path and serves it on background threads.</summary>
     Public Sub Start(ptyPath As String)
-        Port = New FileStream(ptyPath, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+        ' One stream each way: a FileStream read on one thread while written on another can send a
+        ' reply twice.
+        Entrada = New FileStream(ptyPath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
+        Port = New FileStream(ptyPath, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
         Dim reader As New Thread(AddressOf ReadLoop) With {.IsBackground = True}
         Dim worker As New Thread(AddressOf WorkLoop) With {.IsBackground = True}
         reader.Start()
@@ -94,7 +97,7 @@ Public Class Indicator
         Do
             Dim n As Integer
             Try
-                n = Port.Read(buf, 0, buf.Length)
+                n = Entrada.Read(buf, 0, buf.Length)
             Catch ex As IOException
                 n = 0
             End Try
