@@ -79,10 +79,7 @@ Public Class CalibrationTests
 
     ''' <summary>Lets the program's timers run until hecho holds, for at most 10 s.</summary>
     Private Shared Sub EsperarA(ByVal hecho As Func(Of Boolean))
-        Dim fin As Integer = Environment.TickCount + 10000
-        While Not hecho() AndAlso Environment.TickCount < fin
-            Ui.Esperar(50)
-        End While
+        Ui.EsperarHasta(hecho, 10000)
     End Sub
 
     ''' <summary>Answers the next FormEntrarPin with pin.</summary>

@@ -36,10 +36,7 @@ Public Class OnlineTests
     End Sub
 
     Private Shared Sub Esperar(ByVal hecho As Func(Of Boolean))
-        Dim fin As Integer = Environment.TickCount + 5000
-        While Not hecho() AndAlso Environment.TickCount < fin
-            Ui.Esperar(20)
-        End While
+        Ui.EsperarHasta(hecho, 5000)
     End Sub
 
     ''' <summary>A click on one of the view's key pictures (they act on MouseDown).</summary>

@@ -16,10 +16,7 @@ Public Class StartTests
         Ui.CuandoAbra(Of FormAccesoManual)(
             Sub(f)
                 Dim cargado As FieldInfo = GetType(FormAccesoManual).GetField("Cargado", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Dim fin As Integer = Environment.TickCount + 60000
-                While Not CBool(cargado.GetValue(f)) AndAlso Environment.TickCount < fin
-                    Ui.Esperar(50)
-                End While
+                Ui.EsperarHasta(Function() CBool(cargado.GetValue(f)), 60000)
                 enMenu(f)
                 If f.Visible Then f.Close()
             End Sub)

@@ -67,6 +67,14 @@ Public Module Ui
         End While
     End Sub
 
+    ''' <summary>Lets the UI thread run until hecho holds, for at most limite milliseconds.</summary>
+    Public Sub EsperarHasta(ByVal hecho As Func(Of Boolean), ByVal limite As Integer)
+        Dim fin As Integer = Environment.TickCount + limite
+        While Not hecho() AndAlso Environment.TickCount < fin
+            Esperar(20)
+        End While
+    End Sub
+
     Private Sub Revisar(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible Then Continue For
