@@ -10,6 +10,8 @@ Public Class FormDirectDeviceSelect
         lblSNR.Text = SNR.ToString
         lblBusAddress.Text = BusAdr.ToString
         lblSWVersion.Text = SW_Ver
+        lblPROTECTED.Visible = SW_protected
+        lblUNPROTECTED.Visible = Not SW_protected
 
     End Sub
 

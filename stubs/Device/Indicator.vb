@@ -75,7 +75,7 @@ Public Class Indicator
             Input(999) = 11               ' protection: writable, CAL switch open, seal button allowed
             Put(Input, 1000, 264, &H108)  ' parameter version; hardware: PROFINET, fourth output
             Raw = 101234
-            Remote = True : Online = False : BootMode = False : BootRunning = False
+            Remote = False : Online = False : BootMode = False : BootRunning = False
             PinOk = False : ZeroKey = 0 : Tare = 0 : Writing = False
         End SyncLock
     End Sub
@@ -285,7 +285,9 @@ Public Class Indicator
         End If
         If BootMode OrElse n = head Then Return Nothing
         Dim arg = New String(f.Skip(head + 1).Take(n - head - 1).Select(Function(x) ChrW(x)).ToArray())
-        Dim mech = If((Input(999) And 2) = 0, &H81, &H80), seal = If(Input(36) > 0, &H81, &H80)
+        ' The mechanical switch protects when 999 says protected (bit 2) and the software seal is
+        ' not what does it.
+        Dim mech = If((Input(999) And 4) <> 0 AndAlso Input(36) = 0, &H81, &H80), seal = If(Input(36) > 0, &H81, &H80)
         Dim prot = If(mech = &H81 Or seal = &H81, &H81, &H80)
         Dim d As New List(Of Byte)
         Select Case ChrW(f(head))

@@ -321,12 +321,19 @@ Public Class CalibrationTests
     End Sub
 
     <Fact>
-    Public Sub ExecutionErrorInTheResultIsReported()
+    Public Sub MassBeyond32BitsAndExecutionErrorsAreReported()
         Dim eq As Indicator = Dispositivo.Equipo()
         eq.Raw = 100000   ' nothing on the scale: span fails
         Dim spans As New List(Of String), habilitado As Boolean
         Dim mensajes = EnPanel("NodoCAL1",
             Sub(f)
+                ' 500000000.0 with DP 1 is 5000000000 to send: more than the two registers carry.
+                Ui.CuandoAbra(Of FormIntroduccionPeso)(
+                    Sub(d)
+                        Teclear(d.valortxt, Keys.D5, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.Enter)
+                    End Sub)
+                f.butSPAN.PerformClick()
+                spans.Add(f.CAL1_SPAN.Text)
                 Ui.CuandoAbra(Of FormIntroduccionPeso)(
                     Sub(d)
                         Teclear(d.valortxt, Keys.D1, Keys.D0, Keys.D0, Keys.Enter)
@@ -339,8 +346,8 @@ Public Class CalibrationTests
                 spans.Add(f.CAL1_SPAN.Text)
                 habilitado = f.Enabled
             End Sub)
-        Assert.Equal({Textos.PonerMasaCalibracion, Textos.ErrGen, Textos.ConfirmarCalibracion, Textos.ErrGen}, mensajes)
-        Assert.Equal({"10000000", "10000000"}, spans)
+        Assert.Equal({Textos.PonerMasaCalibracion, Textos.Valor32bits, Textos.PonerMasaCalibracion, Textos.ErrGen, Textos.ConfirmarCalibracion, Textos.ErrGen}, mensajes)
+        Assert.Equal({"10000000", "10000000", "10000000"}, spans)
         Assert.Equal(10000000, Reg32(eq.Holding, 1241))
         Assert.True(habilitado)
     End Sub

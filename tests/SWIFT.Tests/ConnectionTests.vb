@@ -54,12 +54,18 @@ Public Class ConnectionTests
         eq.Remote = False
         Dim direccion As String = "", version As String = "", ver As String = "", snr As String = "", cal As String = "", estado As String = "", peso As String = ""
         Dim remoto As Boolean, desprotegido As Boolean, ceroAntes As Color, ceroDespues As Color
+        Dim buscadoDesprotegido As Boolean, buscadoSellado As Boolean
         EnFormulario(
             Sub(f)
                 Buscar(Function(d) d.rbAccessBySNR, "1234",
                        Sub(d)
                            direccion = d.lblBusAddress.Text
                            version = d.lblSWVersion.Text
+                           buscadoDesprotegido = d.lblUNPROTECTED.Visible And Not d.lblPROTECTED.Visible
+                           eq.Input(36) = 1   ' its software seal closed: found again, protected
+                           d.butAcceder.PerformClick()
+                           buscadoSellado = d.lblPROTECTED.Visible And Not d.lblUNPROTECTED.Visible
+                           eq.Input(36) = 0
                        End Sub)
                 f.butRemoteSearch.PerformClick()
                 remoto = eq.Remote
@@ -74,6 +80,8 @@ Public Class ConnectionTests
             End Sub)
         Assert.Equal("1", direccion)
         Assert.Equal("1.0070.0", version)
+        Assert.True(buscadoDesprotegido)
+        Assert.True(buscadoSellado)
         Assert.True(remoto)
         Assert.Equal("Version: 1.0070.0", ver)
         Assert.Equal("  SNR: 12345678", snr)

@@ -9,7 +9,8 @@ Public Module Dispositivo
 
     Private m_Equipo As Indicator
 
-    ''' <summary>The stand-in, restored to its initial state.</summary>
+    ''' <summary>The stand-in, restored to its initial state but in remote mode, so that Connect
+    ''' takes the direct slave-113 path; the tests of the PIN search clear Remote.</summary>
     Public Function Equipo() As Indicator
         If m_Equipo Is Nothing Then
             Dim pty As String = Environment.GetEnvironmentVariable("SWIFT_DEVICE_PTY")
@@ -21,6 +22,7 @@ Public Module Dispositivo
         ' A form closed by the previous test may still be sending the device its reset.
         Threading.Thread.Sleep(300)
         m_Equipo.Reset()
+        m_Equipo.Remote = True
         SWIFT.My.MySettings.Default.Puerto = "1"
         SWIFT.My.MySettings.Default.PuertoBL = "1"
         Return m_Equipo

@@ -13,6 +13,8 @@ Public Module Ui
     Public Respuesta As DialogResult = DialogResult.OK
 
     Private Marshal As Form
+    ''' <summary>An exception that escaped to the message loop, from the program or CuandoAbra.</summary>
+    Private Escapada As Exception
     Private ReadOnly Manejadores As New List(Of KeyValuePair(Of Type, Action(Of Form)))
 
     Private Sub Iniciar()
@@ -25,6 +27,7 @@ Public Module Ui
                 Dim reloj As New Windows.Forms.Timer With {.Interval = 50}
                 AddHandler reloj.Tick, AddressOf Revisar
                 reloj.Start()
+                AddHandler Application.ThreadException, Sub(o, e) Escapar(e.Exception)
                 listo.Set()
                 Application.Run()
             End Sub)
@@ -34,11 +37,13 @@ Public Module Ui
         listo.WaitOne()
     End Sub
 
-    ''' <summary>Runs accion on the UI thread and waits for it, modal dialogs included.</summary>
+    ''' <summary>Runs accion on the UI thread and waits for it, modal dialogs included, for at most
+    ''' two minutes.</summary>
     Public Sub Run(ByVal accion As Action)
         Iniciar()
         Dim fallo As Exception = Nothing
-        Marshal.Invoke(New MethodInvoker(
+        Escapada = Nothing
+        Dim hecho As IAsyncResult = Marshal.BeginInvoke(New MethodInvoker(
             Sub()
                 Try
                     Mensajes.Clear()
@@ -50,6 +55,8 @@ Public Module Ui
                     Manejadores.Clear()
                 End Try
             End Sub))
+        If Not hecho.AsyncWaitHandle.WaitOne(120000) Then Throw New TimeoutException("the forms did not close within two minutes")
+        If fallo Is Nothing Then fallo = Escapada
         If fallo IsNot Nothing Then Throw New Exception(fallo.ToString(), fallo)
     End Sub
 
@@ -75,6 +82,17 @@ Public Module Ui
         End While
     End Sub
 
+    ''' <summary>Keeps an exception that escaped to the message loop and closes the test's forms,
+    ''' answering Yes to their questions, so that Run fails instead of waiting.</summary>
+    Private Sub Escapar(ByVal ex As Exception)
+        Escapada = ex
+        Respuesta = DialogResult.Yes
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Marshal).ToList()
+            f.Enabled = True   ' Mono does not close a disabled form
+            f.Close()
+        Next
+    End Sub
+
     Private Sub Revisar(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             If Not f.Visible Then Continue For
@@ -89,7 +107,14 @@ Public Module Ui
             Dim m As KeyValuePair(Of Type, Action(Of Form)) = Manejadores.FirstOrDefault(Function(x) x.Key.IsInstanceOfType(f))
             If m.Value IsNot Nothing Then
                 Manejadores.Remove(m)
-                Marshal.BeginInvoke(m.Value, f)
+                Marshal.BeginInvoke(New MethodInvoker(
+                    Sub()
+                        Try
+                            m.Value.Invoke(f)
+                        Catch ex As Exception
+                            Escapar(ex)
+                        End Try
+                    End Sub))
             End If
         Next
     End Sub
