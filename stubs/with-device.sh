@@ -6,7 +6,8 @@
 # stand-in (stubs/Device, built if needed) on DEVICE unless SWIFT_NO_DEVICE=1 (tests then run the
 # Indicator class in-process on $SWIFT_DEVICE_PTY), runs the command with SWIFT_DEVICE_PTY,
 # LD_PRELOAD and MONO_IOMAP exported, stops everything afterwards and exits with its status.
-# SWIFT_DEVICE_ARGS adds options for the stand-in (--gd: GigaDevice bootloader).
+# SWIFT_DEVICE_ARGS adds options for the stand-in (--gd: GigaDevice bootloader; --cal-closed:
+# calibration switch closed, software seal offered).
 # Usage: stubs/with-device.sh command [args...]
 set -euo pipefail
 

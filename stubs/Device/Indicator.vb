@@ -285,8 +285,8 @@ Public Class Indicator
         End If
         If BootMode OrElse n = head Then Return Nothing
         Dim arg = New String(f.Skip(head + 1).Take(n - head - 1).Select(Function(x) ChrW(x)).ToArray())
-        ' The mechanical switch protects when 999 says protected (bit 2) and the software seal is
-        ' not what does it.
+        ' The mechanical CAL switch reads closed when 999 says protected (bit 2) with no software
+        ' seal in use.
         Dim mech = If((Input(999) And 4) <> 0 AndAlso Input(36) = 0, &H81, &H80), seal = If(Input(36) > 0, &H81, &H80)
         Dim prot = If(mech = &H81 Or seal = &H81, &H81, &H80)
         Dim d As New List(Of Byte)
