@@ -23,13 +23,10 @@ Public Class BootLoaderTests
             Sub(f)
                 Ui.CuandoAbra(Of FormBootLoader)(
                     Sub(b)
-                        Try
-                            accion(b)
-                        Finally
-                            If b.Visible Then b.Close()
-                            mensajes.AddRange(Ui.Mensajes)
-                            Ui.Mensajes.Clear()
-                        End Try
+                        accion(b)
+                        If b.Visible Then b.Close()
+                        mensajes.AddRange(Ui.Mensajes)
+                        Ui.Mensajes.Clear()
                     End Sub)
                 f.butBootLoader.PerformClick()
             End Sub))

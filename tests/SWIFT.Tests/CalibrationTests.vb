@@ -12,43 +12,32 @@ Imports Textos = SWIFT.My.Resources.textos
 Public Class CalibrationTests
 
     ''' <summary>
-    ''' Opens FrmPrincipal from the start screen and connects: at slave 113 at once, or, given a PIN,
-    ''' through FormDirectDeviceSelect by serial number. Shows the panel of the tree node nodo, runs
-    ''' accion, then disconnects and closes. Returns the message boxes accion gave rise to.
+    ''' Opens FrmPrincipal (ConnectionTests.EnFormulario) and connects: at slave 113 at once, or,
+    ''' given a PIN, through FormDirectDeviceSelect by serial number. Shows the panel of the tree
+    ''' node nodo and runs accion. Returns the message boxes accion gave rise to.
     ''' </summary>
     Private Shared Function EnPanel(ByVal nodo As String, ByVal accion As Action(Of FrmPrincipal), Optional ByVal pin As String = Nothing) As List(Of String)
         Dim mensajes As New List(Of String)
-        Ui.Run(Sub() StartTests.EnPantallaInicio("en",
-            Sub(inicio)
-                Ui.CuandoAbra(Of FrmPrincipal)(
-                    Sub(f)
-                        ' The device search, by serial number with the PIN. Without a PIN it must not
-                        ' open at all; it is cancelled so that the test fails instead of waiting.
-                        Ui.CuandoAbra(Of FormDirectDeviceSelect)(
-                            Sub(d)
-                                d.rbAccessBySNR.Checked = True
-                                d.txtSNR.Text = "12345678"
-                                d.txtPIN_Access.Text = pin
-                                If pin IsNot Nothing Then d.butAcceder.PerformClick()
-                                If d.butACEPTAR.Enabled Then d.butACEPTAR.PerformClick() Else d.butCANCEL.PerformClick()
-                            End Sub)
-                        Ui.Respuesta = DialogResult.Yes   ' read the device's parameters on connecting
-                        f.butRemoteSearch.PerformClick()
-                        f.arbol.SelectedNode = f.arbol.Nodes.Find(nodo, True)(0)
-                        Ui.Mensajes.Clear()
-                        Ui.Respuesta = DialogResult.OK
-                        accion(f)
-                        mensajes.AddRange(Ui.Mensajes)
-                        Ui.Respuesta = DialogResult.Yes
-                        If f.butDesconectar.Visible Then f.butDesconectar.PerformClick()
-                        f.Close()
-                        ' Closing after a PIN search resets the device with keys it does not answer;
-                        ' the stand-in takes them 10 ms after the last byte, before the next test.
-                        Thread.Sleep(100)
-                        Ui.Mensajes.Clear()
+        ConnectionTests.EnFormulario(
+            Sub(f)
+                ' The device search, by serial number with the PIN. Without a PIN it must not
+                ' open at all; it is cancelled so that the test fails instead of waiting.
+                Ui.CuandoAbra(Of FormDirectDeviceSelect)(
+                    Sub(d)
+                        d.rbAccessBySNR.Checked = True
+                        d.txtSNR.Text = "12345678"
+                        d.txtPIN_Access.Text = pin
+                        If pin IsNot Nothing Then d.butAcceder.PerformClick()
+                        If d.butACEPTAR.Enabled Then d.butACEPTAR.PerformClick() Else d.butCANCEL.PerformClick()
                     End Sub)
-                inicio.butCalibracion.PerformClick()
-            End Sub))
+                Ui.Respuesta = DialogResult.Yes   ' read the device's parameters on connecting
+                f.butRemoteSearch.PerformClick()
+                f.arbol.SelectedNode = f.arbol.Nodes.Find(nodo, True)(0)
+                Ui.Mensajes.Clear()
+                Ui.Respuesta = DialogResult.OK
+                accion(f)
+                mensajes.AddRange(Ui.Mensajes)
+            End Sub)
         Return mensajes
     End Function
 

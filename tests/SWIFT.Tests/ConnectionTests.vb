@@ -11,7 +11,7 @@ Public Class ConnectionTests
     ''' Opens FrmPrincipal from the start screen, runs accion on it, disconnects and closes it.
     ''' Returns the texts of the message boxes shown meanwhile.
     ''' </summary>
-    Private Shared Function EnFormulario(ByVal accion As Action(Of FrmPrincipal)) As List(Of String)
+    Friend Shared Function EnFormulario(ByVal accion As Action(Of FrmPrincipal)) As List(Of String)
         Dim mensajes As New List(Of String)
         Ui.Run(Sub() StartTests.EnPantallaInicio("en",
             Sub(inicio)

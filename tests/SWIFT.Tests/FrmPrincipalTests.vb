@@ -12,22 +12,15 @@ Public Class FrmPrincipalTests
 
     ''' <summary>Opens FrmPrincipal from the start screen's button, runs cuerpo on it and closes it.</summary>
     Private Shared Sub EnFormulario(ByVal cuerpo As Action(Of FrmPrincipal))
-        Dim fallo As Exception = Nothing
         Ui.Run(Sub() StartTests.EnPantallaInicio("en",
             Sub(f)
                 Ui.CuandoAbra(Of FrmPrincipal)(
                     Sub(frm)
-                        Try
-                            cuerpo(frm)
-                        Catch ex As Exception
-                            fallo = ex
-                            Ui.Mensajes.Clear()
-                        End Try
+                        cuerpo(frm)
                         frm.Close()
                     End Sub)
                 f.butCalibracion.PerformClick()
             End Sub))
-        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString(), fallo)
     End Sub
 
     ''' <summary>Columns used by the parameter boxes of a panel (distinct left edges).</summary>

@@ -56,7 +56,8 @@ Public Module Ui
                 End Try
             End Sub))
         If Not hecho.AsyncWaitHandle.WaitOne(120000) Then Throw New TimeoutException("the forms did not close within two minutes")
-        If fallo Is Nothing Then fallo = Escapada
+        ' An escaped exception comes first: what failed after it, as its forms were closed, follows from it.
+        If Escapada IsNot Nothing Then fallo = Escapada
         If fallo IsNot Nothing Then Throw New Exception(fallo.ToString(), fallo)
     End Sub
 
