@@ -201,13 +201,8 @@ Partial Public Class FrmPrincipal
                 System.Windows.Forms.Application.DoEvents()
                 System.Windows.Forms.Application.DoEvents()
 
-                Dim vaLorAEnviar As Long
-                ' The entered value is scaled to an integer by the current decimal point setting.
-                ' For example, 12.5 with DP "2" is sent as 1250.
-                vaLorAEnviar = CType(ConvierteConDP(ValorConDP, ValorDPactual), Long)
-
                 ' The accepted range is 0 to 4294967295, the 32 bits the two registers can carry.
-                If vaLorAEnviar >= 4294967296 Or vaLorAEnviar < 0 Then
+                If Val(ValorConDP) >= 4294967296 Or Val(ValorConDP) < 0 OrElse Val(ConvierteConDP(ValorConDP, ValorDPactual)) >= 4294967296 Then
                     Activate()
                     myFrm.Close()
                     MsgBox(My.Resources.textos.Valor32bits, MsgBoxStyle.Exclamation, My.Resources.textos.AtenciónErrordeTipo)
@@ -216,6 +211,11 @@ Partial Public Class FrmPrincipal
                     Me.Enabled = True
                     Exit Sub
                 End If
+
+                Dim vaLorAEnviar As Long
+                ' The entered value is scaled to an integer by the current decimal point setting.
+                ' For example, 12.5 with DP "2" is sent as 1250.
+                vaLorAEnviar = CType(ConvierteConDP(ValorConDP, ValorDPactual), Long)
 
                 m_StartReg = 1001
                 m_NumRegs = 2

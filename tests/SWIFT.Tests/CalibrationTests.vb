@@ -316,7 +316,13 @@ Public Class CalibrationTests
         Dim spans As New List(Of String), habilitado As Boolean
         Dim mensajes = EnPanel("NodoCAL1",
             Sub(f)
-                ' 500000000.0 with DP 1 is 5000000000 to send: more than the two registers carry.
+                ' Twenty 9s are beyond 32 bits as typed; 500000000.0 with DP 1 only once sent (5000000000).
+                Ui.CuandoAbra(Of FormIntroduccionPeso)(
+                    Sub(d)
+                        Teclear(d.valortxt, Enumerable.Repeat(Keys.D9, 20).Concat({Keys.Enter}).ToArray())
+                    End Sub)
+                f.butSPAN.PerformClick()
+                spans.Add(f.CAL1_SPAN.Text)
                 Ui.CuandoAbra(Of FormIntroduccionPeso)(
                     Sub(d)
                         Teclear(d.valortxt, Keys.D5, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.Enter)
@@ -335,8 +341,8 @@ Public Class CalibrationTests
                 spans.Add(f.CAL1_SPAN.Text)
                 habilitado = f.Enabled
             End Sub)
-        Assert.Equal({Textos.PonerMasaCalibracion, Textos.Valor32bits, Textos.PonerMasaCalibracion, Textos.ErrGen, Textos.ConfirmarCalibracion, Textos.ErrGen}, mensajes)
-        Assert.Equal({"10000000", "10000000", "10000000"}, spans)
+        Assert.Equal({Textos.PonerMasaCalibracion, Textos.Valor32bits, Textos.PonerMasaCalibracion, Textos.Valor32bits, Textos.PonerMasaCalibracion, Textos.ErrGen, Textos.ConfirmarCalibracion, Textos.ErrGen}, mensajes)
+        Assert.Equal({"10000000", "10000000", "10000000", "10000000"}, spans)
         Assert.Equal(10000000, Reg32(eq.Holding, 1241))
         Assert.True(habilitado)
     End Sub
