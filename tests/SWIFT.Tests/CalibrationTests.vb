@@ -316,25 +316,16 @@ Public Class CalibrationTests
         Dim spans As New List(Of String), habilitado As Boolean
         Dim mensajes = EnPanel("NodoCAL1",
             Sub(f)
+                ' A span with the mass typed as teclas, then Enter.
+                Dim span = Sub(teclas As IEnumerable(Of Keys))
+                               Ui.CuandoAbra(Of FormIntroduccionPeso)(Sub(d) Teclear(d.valortxt, teclas.Concat({Keys.Enter}).ToArray()))
+                               f.butSPAN.PerformClick()
+                               spans.Add(f.CAL1_SPAN.Text)
+                           End Sub
                 ' Twenty 9s are beyond 32 bits as typed; 500000000.0 with DP 1 only once sent (5000000000).
-                Ui.CuandoAbra(Of FormIntroduccionPeso)(
-                    Sub(d)
-                        Teclear(d.valortxt, Enumerable.Repeat(Keys.D9, 20).Concat({Keys.Enter}).ToArray())
-                    End Sub)
-                f.butSPAN.PerformClick()
-                spans.Add(f.CAL1_SPAN.Text)
-                Ui.CuandoAbra(Of FormIntroduccionPeso)(
-                    Sub(d)
-                        Teclear(d.valortxt, Keys.D5, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.Enter)
-                    End Sub)
-                f.butSPAN.PerformClick()
-                spans.Add(f.CAL1_SPAN.Text)
-                Ui.CuandoAbra(Of FormIntroduccionPeso)(
-                    Sub(d)
-                        Teclear(d.valortxt, Keys.D1, Keys.D0, Keys.D0, Keys.Enter)
-                    End Sub)
-                f.butSPAN.PerformClick()
-                spans.Add(f.CAL1_SPAN.Text)
+                span(Enumerable.Repeat(Keys.D9, 20))
+                span({Keys.D5, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0, Keys.D0})
+                span({Keys.D1, Keys.D0, Keys.D0})
                 eq.Holding(1262) = 0   ' no sensitivity: theoretical calibration fails
                 f.arbol.SelectedNode = f.arbol.Nodes.Find("NodoCAL2", True)(0)
                 f.butCalibrar.PerformClick()
