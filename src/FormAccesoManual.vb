@@ -15,6 +15,7 @@ Public Class FormAccesoManual
     Dim Proceso As Thread
     Dim Cargado As Boolean = False
     Dim formPrincipal As FrmPrincipal
+    Private ReadOnly RxLock As New Object
     Private _synchronizationContext As SynchronizationContext
     Private Sub PonerTituloProgInicial(ByVal lang As String)
         Dim strTitulo As String
@@ -236,6 +237,7 @@ Public Class FormAccesoManual
     Private Sub CargaEnBackgroundFormPrincipal()
         ' A new thread is started on each call. It only hands the work back to the UI thread
         ' through SetForm.
+        Cargado = False
         Proceso = New Thread(New ThreadStart(AddressOf CreacionFormPrincipal))
         Proceso.Start()
     End Sub
@@ -261,6 +263,7 @@ Public Class FormAccesoManual
             ' the saved language is set first.
             Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(My.Settings.Idioma)
             Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(My.Settings.Idioma)
+            If formPrincipal IsNot Nothing AndAlso Not formPrincipal.Visible Then formPrincipal.Dispose()
             formPrincipal = New FrmPrincipal
         End If
     End Sub
@@ -348,69 +351,71 @@ Public Class FormAccesoManual
     Private Sub SerialPort1_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim FinDeMensajeLeido As Boolean = False
         Dim i As Integer
-        Try
-            Dim NumBytes As Integer = SerialPort1.BytesToRead
+        SyncLock RxLock
+            Try
+                Dim NumBytes As Integer = SerialPort1.BytesToRead
 
-            Dim RxArrayTemp(NumBytes - 1) As Byte
-            SerialPort1.Read(RxArrayTemp, 0, NumBytes)
-            ' buffer overflow:
-            If (RxCounter + NumBytes) > 2000 Then
-                ' When a read would pass 2000 bytes, e.g. RxCounter 1990 plus 20 new bytes, the
-                ' accumulated data is dropped and so are the bytes just read.
-                RxCounter = 0
-                Exit Sub
-            End If
-
-            For i = 0 To NumBytes - 1
-                ' PseudoBinFormat decides which buffer is filled. In that mode a &H8D byte flags
-                ' the end of the frame.
-                If PseudoBinFormat Then
-                    BufRxRAW(RxCounter + i) = RxArrayTemp(i)
-                    If RxArrayTemp(i) = &H8D Then EndOfFrameKinetisBootMode = True
-                Else
-                    BufRx(RxCounter + i) = RxArrayTemp(i)
+                Dim RxArrayTemp(NumBytes - 1) As Byte
+                SerialPort1.Read(RxArrayTemp, 0, NumBytes)
+                ' buffer overflow:
+                If (RxCounter + NumBytes) > 2000 Then
+                    ' When a read would pass 2000 bytes, e.g. RxCounter 1990 plus 20 new bytes, the
+                    ' accumulated data is dropped and so are the bytes just read.
+                    RxCounter = 0
+                    Exit Sub
                 End If
 
-                If RxArrayTemp(i) = ByteFinalDeMensaje Then FinDeMensajeLeido = True
-            Next i
-            RxCounter = RxCounter + NumBytes
-
-            If FinDeMensajeLeido Then
-                ' Classification happens only when Response is "W". It checks for 6 and 21, the
-                ' ASCII ACK and NAK codes, anywhere in the buffer, and ACK is checked first.
-                If Response = "W" Then
-                    '======================================================================
-                    If BuscarEnBuffer(BufRx, RxCounter, 6) Then
-                        Response = "ACK"
-                    ElseIf BuscarEnBuffer(BufRx, RxCounter, 21) Then
-                        Response = "NACK"
+                For i = 0 To NumBytes - 1
+                    ' PseudoBinFormat decides which buffer is filled. In that mode a &H8D byte flags
+                    ' the end of the frame.
+                    If PseudoBinFormat Then
+                        BufRxRAW(RxCounter + i) = RxArrayTemp(i)
+                        If RxArrayTemp(i) = &H8D Then EndOfFrameKinetisBootMode = True
                     Else
-                        System.Buffer.BlockCopy(BufRx, 0, BufResponseRAW, 0, RxCounter)
-                        ResponseBytes = RxCounter
-                        Response = "RESP"
+                        BufRx(RxCounter + i) = RxArrayTemp(i)
                     End If
-                End If
-            End If
 
-            If bInterrupcionModoBootloader Then
-                If PseudoBinFormat Then
-                    If EndOfFrameKinetisBootMode Then
-                        If DecodeRxCodedFrameKinetis(RxCounter) = True Then
-                            FlagLectura = "OK"
+                    If RxArrayTemp(i) = ByteFinalDeMensaje Then FinDeMensajeLeido = True
+                Next i
+                RxCounter = RxCounter + NumBytes
+
+                If FinDeMensajeLeido Then
+                    ' Classification happens only when Response is "W". It checks for 6 and 21, the
+                    ' ASCII ACK and NAK codes, anywhere in the buffer, and ACK is checked first.
+                    If Response = "W" Then
+                        '======================================================================
+                        If BuscarEnBuffer(BufRx, RxCounter, 6) Then
+                            Response = "ACK"
+                        ElseIf BuscarEnBuffer(BufRx, RxCounter, 21) Then
+                            Response = "NACK"
                         Else
-                            FlagLectura = "TIMEOUT"
+                            System.Buffer.BlockCopy(BufRx, 0, BufResponseRAW, 0, RxCounter)
+                            ResponseBytes = RxCounter
+                            Response = "RESP"
                         End If
                     End If
-                Else
-                    ' Outside PseudoBinFormat, the read is complete once the expected NumBytesRx
-                    ' bytes have arrived.
-                    If RxCounter >= NumBytesRx Then FlagLectura = "OK"
                 End If
-            End If
+
+                If bInterrupcionModoBootloader Then
+                    If PseudoBinFormat Then
+                        If EndOfFrameKinetisBootMode Then
+                            If DecodeRxCodedFrameKinetis(RxCounter) = True Then
+                                FlagLectura = "OK"
+                            Else
+                                FlagLectura = "TIMEOUT"
+                            End If
+                        End If
+                    Else
+                        ' Outside PseudoBinFormat, the read is complete once the expected NumBytesRx
+                        ' bytes have arrived.
+                        If RxCounter >= NumBytesRx Then FlagLectura = "OK"
+                    End If
+                End If
 
 
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+            End Try
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -436,7 +441,9 @@ Public Class FormAccesoManual
 
     Private Sub SerialPort1_ErrorReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialErrorReceivedEventArgs) Handles SerialPort1.ErrorReceived
         ' A line error resets the counter, which discards any partly received frame.
-        RxCounter = 0
+        SyncLock RxLock
+            RxCounter = 0
+        End SyncLock
     End Sub
 #End Region
 
