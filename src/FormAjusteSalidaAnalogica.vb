@@ -519,7 +519,8 @@ Public Class FormAjusteSalidaAnalogica
 
         If (e.KeyCode = Keys.Enter) Then
             Try
-                uiDAC_Value = Val(txtTwMin.Text)
+                uiDAC_Value = CInt(Math.Max(MIN_TW_VALUE, Math.Min(MAX_TW_VALUE, Val(txtTwMin.Text))))
+                txtTwMin.Text = uiDAC_Value.ToString
             Catch ex As Exception
 
             End Try
@@ -541,7 +542,8 @@ Public Class FormAjusteSalidaAnalogica
     Private Sub txtTwFull_KeyDown(sender As Object, e As KeyEventArgs) Handles txtTwFull.KeyDown
         If (e.KeyCode = Keys.Enter) Then
             Try
-                uiDAC_Value = Val(txtTwFull.Text)
+                uiDAC_Value = CInt(Math.Max(MIN_TW_VALUE, Math.Min(MAX_TW_VALUE, Val(txtTwFull.Text))))
+                txtTwFull.Text = uiDAC_Value.ToString
             Catch ex As Exception
 
             End Try
