@@ -233,6 +233,7 @@ Public Class FormTWSpan
             ' RESET a 0 de la fase.
             ' aixo evita que es delay inicial es salti quan es pasa entre els 2 botons per corregir dos+ cops
             lCntControlFase = 0
+            dValorIncrementSPAN = 0
             iValorIncrementSPAN = 0
             enFasePulse = DECLARACIONES.FasePulsacio.REPOS
         End If
