@@ -269,7 +269,7 @@ Partial Public Class FrmPrincipal
                 AuxNum = CAL1_ZERO.Text
                 ' On invalid input nothing is sent. The field is painted in the error colour and
                 ' remembered, and the caller gets False.
-                If Not IsNumeric(AuxNum) Or Val(AuxNum) >= 4294967296.0 Or Val(AuxNum) < -4294967296.0 Then
+                If Not IsNumeric(AuxNum) Or Val(AuxNum) >= 4294967296.0 Or Val(AuxNum) < -2147483648.0 Then
                     vMemorizaParametroConError(CAL1_ZERO)
                     CAL1_ZERO.BackColor = colorError
                     Return False
@@ -278,12 +278,12 @@ Partial Public Class FrmPrincipal
 
             Else
                 AuxNum = CAL1_ZERO.Text
-                If Not IsNumeric(AuxNum) Or Val(AuxNum) >= 65536.0 Or Val(AuxNum) < -65536.0 Then
+                If Not IsNumeric(AuxNum) Or Val(AuxNum) >= 65536.0 Or Val(AuxNum) < -32768.0 Then
                     vMemorizaParametroConError(CAL1_ZERO)
                     CAL1_ZERO.BackColor = colorError
                     Return False
                 End If
-                m_RegArray(0) = CUShort(CAL1_ZERO.Text)
+                m_RegArray(0) = CUShort(CInt(AuxNum) And 65535)
             End If
 
             ' After a successful upload, CAL1_DEADLOAD is also reset to the unchanged colour, so
@@ -351,7 +351,9 @@ Partial Public Class FrmPrincipal
         ' 5.3-high title band. Both start 0.7 above the current Y.
         DibujarCaja(e, 17, Pagina_PosicionY - 0.7, Caja_X2, Pagina_PosicionY + EspacioNecesario + 1.5, 0.1, Color.Black)
         DibujarCaja(e, 17, Pagina_PosicionY - 0.7, Caja_X2, Pagina_PosicionY + 5.3, 0.2, Color.Black)
-        e.Graphics.DrawString(Titulo, New Font("Arial", 11, FontStyle.Bold), Brushes.Black, 18, Pagina_PosicionY)
+        Using fuenteTitulo As New Font("Arial", 11, FontStyle.Bold)
+            e.Graphics.DrawString(Titulo, fuenteTitulo, Brushes.Black, 18, Pagina_PosicionY)
+        End Using
         ' Moves past the title so the node content starts below the band.
         Pagina_PosicionY = Pagina_PosicionY + SaltoLinea + 2
 
