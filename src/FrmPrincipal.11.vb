@@ -26,13 +26,17 @@ Partial Public Class FrmPrincipal
             Pagina_PosicionY = 15
             DibujarCaja(e, 17, Pagina_PosicionY - 0.7, Caja_X2, Pagina_PosicionY + 6, 0.2, Color.Black)
 
-            e.Graphics.DrawString(My.Resources.textos.PrintConfigSWIFT, New Font("Arial", 13, FontStyle.Bold), Brushes.Black, 17 + 1, Pagina_PosicionY)
+            Using FuenteTitulo As New Font("Arial", 13, FontStyle.Bold)
+                e.Graphics.DrawString(My.Resources.textos.PrintConfigSWIFT, FuenteTitulo, Brushes.Black, 17 + 1, Pagina_PosicionY)
+            End Using
 
 
             ' IMPRIME OBSERVACIONES
             Pagina_PosicionY = 25
             Cambia_Tipo_Letra("Arial", 9, FontStyle.Bold)
-            e.Graphics.DrawString(My.Resources.textos.PrintObs, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, 17 + 1, Pagina_PosicionY)
+            Using FuenteObs As New Font("Arial", 9, FontStyle.Bold)
+                e.Graphics.DrawString(My.Resources.textos.PrintObs, FuenteObs, Brushes.Black, 17 + 1, Pagina_PosicionY)
+            End Using
 
             SaltoLinea = 5
 
