@@ -239,6 +239,7 @@ Partial Public Class FrmPrincipal
                 Cargando = False
                 Me.TimerDisplay.Enabled = True
                 FormularioReescritura.Close()
+                SmrnControl1.RcvTimeout = 150
                 Exit Function
             End If
         End If
@@ -349,6 +350,8 @@ Partial Public Class FrmPrincipal
             Cargando = False
             Me.TimerDisplay.Enabled = True
             FormularioReescritura.Close()
+            SmrnControl1.RcvTimeout = 150
+            Exit Function
         End If
 
 
@@ -587,7 +590,14 @@ Partial Public Class FrmPrincipal
         m_NumRegs = 1
 
         m_RegArray(0) = Ordre.LeerNomStationName
-        UploadParametro()
+        If Not UploadParametro() Then
+            MsgBox(My.Resources.textos.ErrCom, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.textos.AtenciónError)
+            Cargando = False
+            SmrnControl1.RcvTimeout = 150
+            Me.TimerDisplay.Enabled = True
+            Cursor.Current = Cursors.Default
+            Return False
+        End If
 
         m_NumRegs = 1
         ' Register 1003 holds the result of the command just sent.
