@@ -840,12 +840,12 @@ Partial Public Class FrmPrincipal
                     TimerDisplay.Enabled = True
                     Me.Enabled = True
                 End If
-                AurConfig.Dispose()
 
                 ' Runs after both OK and Cancel.
                 bUpdateCalibDAC(0)
             End If
         End If
+        AurConfig.Dispose()
 
     End Sub
 
@@ -875,9 +875,9 @@ Partial Public Class FrmPrincipal
                     Me.Enabled = True
                 End If
                 bMostrarPesox10 = False
-                Form_TWSPAN.Dispose()
             End If
         End If
+        Form_TWSPAN.Dispose()
     End Sub
 
     Private Sub EnableButtons_Conectado()
