@@ -39,6 +39,10 @@ eh:
         ' Every failure, including one from Open, closes the port so the next attempt starts from
         ' a closed state.
         If FormAccesoManual.SerialPort1.IsOpen Then FormAccesoManual.SerialPort1.Close()
+        butReconectar.Enabled = True
+        butRemoteSearch.Enabled = True
+        Me.UseWaitCursor = False
+        Cursor.Current = Cursors.Default
 
         ' Error 57 is shown as "device not found" rather than the raw runtime description.
         If Err.Number = 57 Then
@@ -77,7 +81,7 @@ eh:
         TimerDisplay.Enabled = True
 
 
-        Dim fOnline As New FormONLINE
+        Dim fOnline As FormONLINE = FormONLINE
         bVisualizacionOnlineON = True
         DisplayText("0nLine", False, False, False, False, 0)
 
