@@ -94,12 +94,14 @@ Partial Public Class FrmPrincipal
                     Dim CMB = CType(c, ComboBox)
                     Dim ValSplit() As String = Split(archivo.getParametro(ValoresTextBox(0), ValoresTextBox(1)), "-")  'Splitamos el valor del fichero de parametros p.ej 3-"Prog","PCrem.Off"
 
-                    ' A value without "-" throws on ValSplit(1). The exception is ignored and the
-                    ' combo keeps whatever text it had.
+                    ' A value without "-" throws on ValSplit(1). The defaults are then loaded
+                    ' and AllOK is cleared.
                     Try
                         ' Como los  combobox de estado pueden ser varios IDs y en el archivo de parametros grabamos el ID con que se escribre al equipo, puede que haya varios combos en el fichero de parametros
                         CMB.Text = ValSplit(1)
                     Catch ex As Exception
+                        ValoresPorDefectoControles(c)
+                        AllOK = False
                     End Try
 
                     CMB.BackColor = colorNoCambios
