@@ -209,6 +209,11 @@ Partial Public Class FrmPrincipal
             m_NumRegs = 1
             m_StartReg = 1003
             nStatus = SmrnControl1.MbReadHoldingRegs(m_SlaveAddress, m_StartReg, m_NumRegs, m_RegArray)
+            If nStatus <> SMRNControl.MB_STATUS.OK Then
+                MuestraErrorConexión()
+                TimerDisplay.Enabled = True
+                Exit Sub
+            End If
             Dim iStatus As Integer
             ' Only the low four bits are used. A value of 2 shows the execution error text.
             iStatus = CInt(SetRegisterData()) And &HF
