@@ -68,10 +68,10 @@ Partial Public Class FrmPrincipal
                             valorString = "0"
                         End If
                         ' UInt32.MaxValue + 1 widens to Long 4294967296, so the bound itself does
-                        ' not overflow. Values from -4294967296 to 4294967295 pass. Or does not
+                        ' not overflow. Values from -2147483648 to 4294967295 pass. Or does not
                         ' short-circuit, but Val returns 0 for non-numeric text, so the later
                         ' tests do not throw.
-                        If Not IsNumeric(valorString) Or Val(valorString) >= UInt32.MaxValue + 1 Or Val(valorString) < -(UInt32.MaxValue + 1) Then
+                        If Not IsNumeric(valorString) Or Val(valorString) >= UInt32.MaxValue + 1 Or Val(valorString) < Int32.MinValue Then
                             ctl.BackColor = colorError
                             SetControlesModBus = False
                             vMemorizaParametroConError(ctl)
@@ -93,10 +93,9 @@ Partial Public Class FrmPrincipal
                             'ERROR DE TEXTO NO TENGO NUMEROS DUMMY-----------------
                             valorString = "0"
                         End If
-                        ' The accepted range is -65536 to 65535. Negatives are stored below
-                        ' through their low 16 bits, so -65536 and 0 reach the device as the same
-                        ' register value.
-                        If Not IsNumeric(valorString) Or Val(valorString) >= UInt16.MaxValue + 1 Or Val(valorString) < -(UInt16.MaxValue + 1) Then
+                        ' The accepted range is -32768 to 65535. Negatives are stored below
+                        ' through their low 16 bits.
+                        If Not IsNumeric(valorString) Or Val(valorString) >= UInt16.MaxValue + 1 Or Val(valorString) < Int16.MinValue Then
                             ctl.BackColor = colorError
                             SetControlesModBus = False
                             vMemorizaParametroConError(ctl)
@@ -107,7 +106,7 @@ Partial Public Class FrmPrincipal
                         Else
                             ' A negative value is sent as its 16-bit two's complement: CInt gives
                             ' four bytes and only the low two are kept. For example, -1 becomes
-                            ' 65535, -5 becomes 65531 and -65536 becomes 0.
+                            ' 65535 and -5 becomes 65531.
                             Dim bytes() As Byte = BitConverter.GetBytes(CInt(valorString))
                             m_RegArray(0) = BitConverter.ToUInt16(bytes, 0)
                         End If
@@ -243,7 +242,7 @@ L12:
                                 'ERROR DE TEXTO NO TENGO NUMEROS DUMMY-----------------
                                 valorString = "0"
                             End If
-                            If Not IsNumeric(valorString) Or Val(valorString) >= UInt32.MaxValue + 1 Or Val(valorString) < -(UInt32.MaxValue + 1) Then
+                            If Not IsNumeric(valorString) Or Val(valorString) >= UInt32.MaxValue + 1 Or Val(valorString) < Int32.MinValue Then
                                 ctl.BackColor = colorError
                                 bEnviaControlAEquipo = False
                                 vMemorizaParametroConError(ctl)
@@ -267,7 +266,7 @@ L12:
                                 'ERROR DE TEXTO NO TENGO NUMEROS DUMMY-----------------
                                 valorString = "0"
                             End If
-                            If Not IsNumeric(valorString) Or Val(valorString) >= UInt16.MaxValue + 1 Or Val(valorString) < -(UInt16.MaxValue + 1) Then
+                            If Not IsNumeric(valorString) Or Val(valorString) >= UInt16.MaxValue + 1 Or Val(valorString) < Int16.MinValue Then
                                 ctl.BackColor = colorError
                                 bEnviaControlAEquipo = False
                                 vMemorizaParametroConError(ctl)
@@ -363,8 +362,8 @@ Exit_SetControlesModBus:
                 Dim texto As String
                 texto = ListaValoresTextBox.Item(nameTB)
                 'Função para converter 
-                m_RegArray(0) = CUShort(CInt(texto) >> 16)
-                m_RegArray(1) = CUShort(CInt(texto) And &HFFFF)
+                m_RegArray(0) = CUShort((CLng(texto) >> 16) And &HFFFF)
+                m_RegArray(1) = CUShort(CLng(texto) And &HFFFF)
             Else
                 m_RegArray(0) = CUShort(CAL1_LINC.Text)
             End If
@@ -392,8 +391,8 @@ Exit_SetControlesModBus:
                 Dim texto As String
                 texto = ListaValoresTextBox.Item(nameTB)
                 'Funçao para converter...
-                m_RegArray(0) = CUShort(CInt(texto) >> 16)
-                m_RegArray(1) = CUShort(CInt(texto) And &HFFFF)
+                m_RegArray(0) = CUShort((CLng(texto) >> 16) And &HFFFF)
+                m_RegArray(1) = CUShort(CLng(texto) And &HFFFF)
             Else
                 m_RegArray(0) = CUShort(CAL1_LINI.Text)
             End If
