@@ -566,9 +566,8 @@ Partial Public Class FrmPrincipal
 
         SaveFileDialog1.Filter = "SWIFT Config File (*.ucfg)|*.ucfg"
         SaveFileDialog1.Title = My.Resources.textos.SalvarArchivodeConfiguración
-        SaveFileDialog1.ShowDialog()
-        ' Only a non-empty file name is saved. The dialog result itself is not checked.
-        If SaveFileDialog1.FileName <> "" Then
+        ' Only a confirmed dialog with a non-empty file name is saved.
+        If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK AndAlso SaveFileDialog1.FileName <> "" Then
             If archivo.SalvarComo(SaveFileDialog1.FileName.ToString) Then
                 MsgBox(My.Resources.textos.ArchivoSalvadoconÉxito, MsgBoxStyle.OkOnly, "SWIFT PC ")
                 PonerTituloProgPrincical(System.IO.Path.GetFileName(SaveFileDialog1.FileName))
