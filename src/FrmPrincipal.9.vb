@@ -357,7 +357,7 @@ Partial Public Class FrmPrincipal
         Dim valorLastOnTB As String = ListaValoresTextBox.Item(valortxt.Name)
         If e.Control Then
             If e.KeyCode = Keys.C Then
-                If Not valorLastOnTB = "" Then
+                If Not valorLastOnTB = "" And Not valorLastOnTB = "-" Then
                     If valorDPdiferente = "-" Then
                         ' CInt takes the stored digit string, which holds no separators, so the
                         ' copied text is formatted from the same number the box shows.
@@ -391,13 +391,13 @@ Partial Public Class FrmPrincipal
         ' that key is Backspace, Ctrl, Shift or Alt. Typing then replaces the old number, while
         ' Backspace edits it.
         If LastControlTB Is Nothing Then
-            If Not (e.KeyCode = Windows.Forms.Keys.Back) And Not (e.KeyCode = Windows.Forms.Keys.ControlKey) And Not (e.KeyCode = Windows.Forms.Keys.Shift) And Not (e.KeyCode = Windows.Forms.Keys.ShiftKey) And Not (e.KeyCode = Windows.Forms.Keys.Alt) Then
+            If Not (e.KeyCode = Windows.Forms.Keys.Back) And Not (e.KeyCode = Windows.Forms.Keys.ControlKey) And Not (e.KeyCode = Windows.Forms.Keys.Shift) And Not (e.KeyCode = Windows.Forms.Keys.ShiftKey) And Not (e.KeyCode = Windows.Forms.Keys.Alt) And Not (e.KeyCode = Windows.Forms.Keys.Menu) Then
                 valorLastOnTB = ""
             End If
         Else
             If LastControlTB.Name <> valortxt.Name Then
 
-                If Not (e.KeyCode = Windows.Forms.Keys.Back) And Not (e.KeyCode = Windows.Forms.Keys.ControlKey) And Not (e.KeyCode = Windows.Forms.Keys.Shift) And Not (e.KeyCode = Windows.Forms.Keys.ShiftKey) And Not (e.KeyCode = Windows.Forms.Keys.Alt) Then
+                If Not (e.KeyCode = Windows.Forms.Keys.Back) And Not (e.KeyCode = Windows.Forms.Keys.ControlKey) And Not (e.KeyCode = Windows.Forms.Keys.Shift) And Not (e.KeyCode = Windows.Forms.Keys.ShiftKey) And Not (e.KeyCode = Windows.Forms.Keys.Alt) And Not (e.KeyCode = Windows.Forms.Keys.Menu) Then
                     valorLastOnTB = ""
                 End If
             End If
