@@ -116,8 +116,8 @@ Public Class GestionArchivos
 
     Public Function getParametro(ByVal Nodo As String, ByVal Clave As String) As String
 
-        ' With no file name, values set in memory are not read back.
-        If ficheroXMLconfig = "" Then
+        ' With no file name and nothing set in memory, there is nothing to read back.
+        If ficheroXMLconfig = "" AndAlso config.SelectSingleNode("Configuracion") Is Nothing Then
             Return ""
         End If
 
@@ -164,15 +164,16 @@ Public Class GestionArchivos
 
     Public Function Abrir_Archivo_Externo(ByVal Ruta_y_Nombre As String, ByRef mensajeerror As String, ByVal sacarmensajeerror As Integer) As Boolean
         Try
-            Dim Proce As New Process
-            ' Quoted so a path with spaces stays one item. Shell execute opens it with its
-            ' associated program.
-            Dim SI As New ProcessStartInfo("""" & Ruta_y_Nombre & """")
-            SI.UseShellExecute = True
-            SI.WindowStyle = ProcessWindowStyle.Normal
-            Proce.StartInfo = SI
-            Proce.Start()
-            Return True
+            Using Proce As New Process
+                ' Quoted so a path with spaces stays one item. Shell execute opens it with its
+                ' associated program.
+                Dim SI As New ProcessStartInfo("""" & Ruta_y_Nombre & """")
+                SI.UseShellExecute = True
+                SI.WindowStyle = ProcessWindowStyle.Normal
+                Proce.StartInfo = SI
+                Proce.Start()
+                Return True
+            End Using
         Catch ex As Exception
             mensajeerror = ex.Message
 
