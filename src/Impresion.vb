@@ -54,14 +54,21 @@ Public Module Impresion
             AreaImprimible_Milimetros_Ancho = DecimasPulgada_a_Milimetros(CSng(elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.Width))
             ' En vertical  el margen izquierdo
             If elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.X > 16.7 Then  ' es muy cero con decimales
-                AreaImprimible_Milimetros_Alto -= DecimasPulgada_a_Milimetros(CSng(elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.X - 16.7))
+                AreaImprimible_Milimetros_Ancho -= DecimasPulgada_a_Milimetros(CSng(elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.X - 16.7))
             End If
             ' En vertical el margen superior
             If elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.Y > 16.7 Then  ' es muy cero con decimales
-                AreaImprimible_Milimetros_Ancho -= DecimasPulgada_a_Milimetros(CSng(elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.Y - 16.7))
+                AreaImprimible_Milimetros_Alto -= DecimasPulgada_a_Milimetros(CSng(elPrintDocument.PrinterSettings.DefaultPageSettings.PrintableArea.Y - 16.7))
             End If
         End If
-        Duplex = elPrintDocument.PrinterSettings.Duplex
+        Select Case elPrintDocument.PrinterSettings.Duplex
+            Case Printing.Duplex.Simplex
+                Duplex = eDuplex.No
+            Case Printing.Duplex.Vertical, Printing.Duplex.Horizontal
+                Duplex = eDuplex.Si
+            Case Else
+                Duplex = eDuplex.Indeterminado
+        End Select
     End Sub
 
     Public Function Cambia_Tipo_Letra(ByVal _ListaFontNames As String, ByVal _FontSize As Single, ByVal _FontStyle As FontStyle) As Boolean
@@ -83,12 +90,12 @@ Public Module Impresion
             If posiblefont.Length > 0 Then
                 Try
                     'Si se le pasa un nombre de font inválido la instrucción no da error, pero tampoco crea el font
-                    Font = New Font(posiblefont, _FontSize) 'Recrea el font
+                    CambiaFont(New Font(posiblefont, _FontSize)) 'Recrea el font
                 Catch ex As Exception
                 End Try
                 If Font.Name.ToString.Contains(posiblefont) Then ' Una condición mas para saber si el font existe
                     Try
-                        Font = New Font(posiblefont, _FontSize, _FontStyle) 'Recrea el font
+                        CambiaFont(New Font(posiblefont, _FontSize, _FontStyle)) 'Recrea el font
                         ' The line step is the font height converted to millimetres plus a 0.1 mm
                         ' gap.
                         SaltoLinea = 0.1 + DecimasPulgada_a_Milimetros(Font.GetHeight)
@@ -107,10 +114,15 @@ Public Module Impresion
         Next
 
         ' No listed font was usable, so Arial is used with the requested size and style.
-        Font = New Font("Arial", _FontSize, _FontStyle)
+        CambiaFont(New Font("Arial", _FontSize, _FontStyle))
         SaltoLinea = 0.1 + DecimasPulgada_a_Milimetros(Font.GetHeight)
         Return False
     End Function
+    Private Sub CambiaFont(ByVal nuevo As Font)
+        Dim anterior As Font = Font
+        Font = nuevo
+        If anterior IsNot Nothing AndAlso anterior IsNot nuevo Then anterior.Dispose()
+    End Sub
     Public Enum eOrientacion
         Vertical = 0
         Horizontal = 1
@@ -140,11 +152,10 @@ Public Module Impresion
         'Posición
         Select Case Alineacion
             Case eImprimeTexto_Alineacion.Derecha
-                ' For right alignment, X is the right edge. The width is always measured with the
-                ' module font, not _font.
-                PosicionX = PosicionX - Text_Width(PrintPageEventArgs, Texto)
+                ' For right alignment, X is the right edge. The width is measured with _font.
+                PosicionX = PosicionX - Text_Width(PrintPageEventArgs, Texto, _font)
             Case eImprimeTexto_Alineacion.Centro
-                PosicionX = PosicionX - (Text_Width(PrintPageEventArgs, Texto) / 2)
+                PosicionX = PosicionX - (Text_Width(PrintPageEventArgs, Texto, _font) / 2)
         End Select
 
         Try
@@ -162,20 +173,26 @@ Public Module Impresion
         Dim ret As Single = 0.0
         If Not Texto Is Nothing Then
             If Texto.Length > 0 Then
-                Dim fmt As New StringFormat
-                Dim rectF As New RectangleF(0, 0, 32000, 32000)
-                Dim ranges(1) As CharacterRange
-                ranges(0) = New CharacterRange(0, Texto.Length)
-                Dim Regions(1) As Region
-                Regions(0) = New Region()
-                fmt.SetMeasurableCharacterRanges(ranges)
-                rectF = _
-                PrintPageEventArgs.Graphics.MeasureCharacterRanges( _
-                    Texto, _Font, rectF, fmt)(0).GetBounds( _
-                    PrintPageEventArgs.Graphics)
-                ' Uses Right rather than Width, so any left offset before the first glyph is
-                ' counted.
-                ret = rectF.Right
+                Using fmt As New StringFormat
+                    Dim rectF As New RectangleF(0, 0, 32000, 32000)
+                    Dim ranges(1) As CharacterRange
+                    ranges(0) = New CharacterRange(0, Texto.Length)
+                    Dim Regions(1) As Region
+                    Regions(0) = New Region()
+                    fmt.SetMeasurableCharacterRanges(ranges)
+                    Dim medidas As Region() = _
+                    PrintPageEventArgs.Graphics.MeasureCharacterRanges( _
+                        Texto, _Font, rectF, fmt)
+                    rectF = medidas(0).GetBounds( _
+                        PrintPageEventArgs.Graphics)
+                    For Each medida As Region In medidas
+                        medida.Dispose()
+                    Next
+                    Regions(0).Dispose()
+                    ' Uses Right rather than Width, so any left offset before the first glyph is
+                    ' counted.
+                    ret = rectF.Right
+                End Using
             End If
             ' A zero measurement falls back to MeasureString. Nothing or an empty string returns
             ' 0.
@@ -260,10 +277,10 @@ Public Module Impresion
                 'Ni una palabra se mete en su totalidad, tenemos que trocearla
                 If Texto_a_Imprimir.Length = 0 Then
                     'recoge la primera palabra
-                    Texto_a_Imprimir = DesmontaString(Cadena, 1, "ø")
-                    ' Not even the first word fits, so everything up to the first ø becomes the
-                    ' line, whatever its width. The 2 also skips the marker.
-                    Cadena = Trim(Mid(Cadena, 2 + Len(DesmontaString(Cadena, 1, "ø")), Cadena.Length))
+                    Texto_a_Imprimir = DesmontaString(Cadena, 1, " ")
+                    ' Not even the first word fits, so that word alone becomes the line, whatever
+                    ' its width.
+                    Cadena = Trim(Mid(Cadena, 1 + Len(DesmontaString(Cadena, 1, " ")), Cadena.Length))
                 End If
                 Continua = False
             End If
@@ -399,7 +416,9 @@ Public Module Impresion
         ByVal Grosor As Single, ByVal Color As Drawing.Color)
         '   ByVal Grosor  Espesor de las líneas
         RecalculaCoordenadas(x1, y1, x2, y2)
-        PrintPageEventArgs.Graphics.DrawLine(New Pen(Color, Grosor), x1, y1, x2, y2)
+        Using lapiz As New Pen(Color, Grosor)
+            PrintPageEventArgs.Graphics.DrawLine(lapiz, x1, y1, x2, y2)
+        End Using
     End Sub
 
     ''' <summary>
