@@ -73,7 +73,9 @@ Partial Public Class FrmPrincipal
                                 ' and the title below it is pushed down by EspacioTituloCourier.
                                 Dim heje As Single = CSng((16 * ifila)) + PosicionY
                                 Dim ancho As Single = CSng(27 + (35 * columna)) - 5
-                                e.Graphics.DrawString(c2.Text, New Font("Courier New", 9), Brushes.Black, New Drawing.PointF(ancho, heje))
+                                Using fuenteExtra As New Font("Courier New", 9)
+                                    e.Graphics.DrawString(c2.Text, fuenteExtra, Brushes.Black, New Drawing.PointF(ancho, heje))
+                                End Using
                                 Exit For
                             End If
                         End If
@@ -82,7 +84,9 @@ Partial Public Class FrmPrincipal
             Next
         End If
         If EsLabel Then
-            e.Graphics.DrawString(c.Text, New Font("Calibri", 8, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier))
+            Using fuenteTitulo As New Font("Calibri", 8, FontStyle.Bold)
+                e.Graphics.DrawString(c.Text, fuenteTitulo, Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier))
+            End Using
         Else
             Dim layoutRectangle As New RectangleF
             Dim nombreFuente As String
@@ -104,7 +108,9 @@ Partial Public Class FrmPrincipal
             Dim texto As String = c.Text
             ' An empty value prints as two quote marks, so a blank field still shows on the sheet.
             If texto = "" Then texto = ControlChars.Quote & ControlChars.Quote
-            e.Graphics.DrawString(texto, New Font(nombreFuente, 10, FontStyle.Bold), Brushes.Black, layoutRectangle)
+            Using fuenteValor As New Font(nombreFuente, 10, FontStyle.Bold)
+                e.Graphics.DrawString(texto, fuenteValor, Brushes.Black, layoutRectangle)
+            End Using
         End If
     End Sub
     Private Sub ImprimeControlOPT_BLQTEC(ByVal c As Control, ByVal t As Long, ByVal e As System.Drawing.Printing.PrintPageEventArgs, Optional ByVal EsLabel As Boolean = False, Optional ByVal PosicionY As Single = 0)
@@ -115,16 +121,18 @@ Partial Public Class FrmPrincipal
         Dim Wabs As Single = CSng(27 + (35 * columna) + IIf(EsLabel, 0, 3))
         ' Each pair is 4 lower than the one before; the label text starts 7 to the right of its
         ' combo value.
-        e.Graphics.DrawString(OPT_BLQTEC0.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier))
-        e.Graphics.DrawString(OPT_BLQTEC1.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 4))
-        e.Graphics.DrawString(OPT_BLQTEC2.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 8))
-        e.Graphics.DrawString(OPT_BLQTEC3.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 12))
-        e.Graphics.DrawString(OPT_BLQTEC4.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 16))
-        e.Graphics.DrawString("- " & lBLQ0.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier))
-        e.Graphics.DrawString("- " & lBLQ1.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 4))
-        e.Graphics.DrawString("- " & lBLQ2.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 8))
-        e.Graphics.DrawString("- " & lBLQ3.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 12))
-        e.Graphics.DrawString("- " & lBLQ4.Text, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 16))
+        Using fuenteValor As New Font("Arial", 9, FontStyle.Bold)
+            e.Graphics.DrawString(OPT_BLQTEC0.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier))
+            e.Graphics.DrawString(OPT_BLQTEC1.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 4))
+            e.Graphics.DrawString(OPT_BLQTEC2.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 8))
+            e.Graphics.DrawString(OPT_BLQTEC3.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 12))
+            e.Graphics.DrawString(OPT_BLQTEC4.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs, HAbs + EspacioTituloCourier + 16))
+            e.Graphics.DrawString("- " & lBLQ0.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier))
+            e.Graphics.DrawString("- " & lBLQ1.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 4))
+            e.Graphics.DrawString("- " & lBLQ2.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 8))
+            e.Graphics.DrawString("- " & lBLQ3.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 12))
+            e.Graphics.DrawString("- " & lBLQ4.Text, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 7, HAbs + EspacioTituloCourier + 16))
+        End Using
     End Sub
     Private Sub ImprimeControlFBETHERNETIP(ByVal t As Long, ByVal e As System.Drawing.Printing.PrintPageEventArgs, Optional ByVal EsLabel As Boolean = False, Optional ByVal PosicionY As Single = 0)
         ' This block uses three slots per row; for t = 1 the IP prints at x = 30 + 35 = 65 and the
@@ -135,9 +143,11 @@ Partial Public Class FrmPrincipal
         Dim HAbs As Single = CSng((16 * ifila) + IIf(EsLabel, 0, 5) + PosicionY)
         Dim Wabs As Single = CSng(27 + (35 * columna) + IIf(EsLabel, 0, 3))
         Dim ip As String = ETHERNETIP_IP1.Text & "." & ETHERNETIP_IP2.Text & "." & ETHERNETIP_IP3.Text & "." & ETHERNETIP_IP4.Text
-        e.Graphics.DrawString(ip, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 35, HAbs + EspacioTituloCourier))
-        ip = ETHERNETIP_MASK1.Text & "." & ETHERNETIP_MASK2.Text & "." & ETHERNETIP_MASK3.Text & "." & ETHERNETIP_MASK4.Text
-        e.Graphics.DrawString(ip, New Font("Arial", 9, FontStyle.Bold), Brushes.Black, New Drawing.PointF(Wabs + 70, HAbs + EspacioTituloCourier))
+        Using fuenteValor As New Font("Arial", 9, FontStyle.Bold)
+            e.Graphics.DrawString(ip, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 35, HAbs + EspacioTituloCourier))
+            ip = ETHERNETIP_MASK1.Text & "." & ETHERNETIP_MASK2.Text & "." & ETHERNETIP_MASK3.Text & "." & ETHERNETIP_MASK4.Text
+            e.Graphics.DrawString(ip, fuenteValor, Brushes.Black, New Drawing.PointF(Wabs + 70, HAbs + EspacioTituloCourier))
+        End Using
     End Sub
 #Region "Calibraciones (GENERICO)"
     Private Sub CAL1_LCAP_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CAL1_LCAP.KeyDown
