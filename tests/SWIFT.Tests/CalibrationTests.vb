@@ -146,7 +146,10 @@ Public Class CalibrationTests
         Dim progreso As List(Of String) = Nothing, tecleado As String = "", span As String = ""
         Dim mensajes = EnPanel("NodoCAL2",
             Sub(f)
+                ' Ctrl+C on a lone minus sign copies nothing; Delete then starts afresh.
+                Teclear(f.CAL1_LCAP, Keys.OemMinus, Keys.Control Or Keys.C)
                 Teclear(f.CAL1_LCAP, Keys.Delete, Keys.D2, Keys.D0, Keys.D0, Keys.D0, Keys.D0)
+                Teclear(f.CAL1_LINC, Keys.Delete, Keys.OemMinus, Keys.D5)
                 tecleado = f.CAL1_LCAP.Text
                 progreso = Durante(Sub() f.butCalibrar.PerformClick())
                 span = f.CAL1_SPAN.Text
@@ -154,6 +157,7 @@ Public Class CalibrationTests
         Assert.Equal({Textos.ConfirmarCalibracion}, mensajes)
         Assert.Equal("2000.0", tecleado)
         Assert.Equal(20000, Reg32(eq.Holding, 1259))
+        Assert.Equal(-5, Reg32(eq.Holding, 1243))   ' a negative value goes as its two's complement
         Assert.Equal(18, eq.Holding(18))
         Assert.Contains(Textos.Calibrando, progreso)
         Assert.Equal(200000, Reg32(eq.Holding, 1241))   ' 20000 * 10^7 / (2 mV/V * 500000)
@@ -221,6 +225,13 @@ Public Class CalibrationTests
                         paso(Sub() d.butUP.PerformClick(), &H10000 Or 11000)
                         paso(Sub() d.RB_TWFull.Checked = True, &H10000 Or 54610)
                         paso(Sub() d.butDown.PerformClick(), &H10000 Or 54600)
+                        ' A value typed out of range is held to 0..6553 on Enter.
+                        Dim escribir = Sub(valor As String)
+                                           d.txtTwFull.Text = valor
+                                           Teclear(d.txtTwFull, Keys.Enter)
+                                       End Sub
+                        paso(Sub() escribir("-5"), &H10000)
+                        paso(Sub() escribir("9999"), &H10000 Or 65530)
                         paso(Sub() d.RB_Mode0_10.Checked = True, &H70000 Or 59580)
                         comando = eq.Holding(1000)
                         d.butOK.PerformClick()
@@ -232,7 +243,7 @@ Public Class CalibrationTests
                 enviados.Add(CInt(f.SA_TWM.Text))
                 enviados.Add(CInt(f.SA_TWF.Text))
             End Sub)
-        Assert.Equal({&H10000 Or 10990, &H10000 Or 11000, &H10000 Or 54610, &H10000 Or 54600, &H70000 Or 59580,
+        Assert.Equal({&H10000 Or 10990, &H10000 Or 11000, &H10000 Or 54610, &H10000 Or 54600, &H10000, &H10000 Or 65530, &H70000 Or 59580,
                       0, 3, 0, 5958}, enviados)
         Assert.Equal(128, comando)
     End Sub

@@ -180,6 +180,7 @@ Public Class ConnectionTests
     Public Sub WriteRefusalsAreReportedAndNothingIsSaved()
         Dim eq As Indicator = Dispositivo.Equipo()
         Dim repetidos As New List(Of String), divisiones As New List(Of String), direccion As New List(Of String), protegido As New List(Of String)
+        Dim cero As New List(Of String)
         Dim colorProtegido As Color, orden As Integer
         EnFormulario(
             Sub(f)
@@ -199,9 +200,12 @@ Public Class ConnectionTests
                 f.butUpload.PerformClick()
                 divisiones.AddRange(Ui.Mensajes) : Ui.Mensajes.Clear()
                 f.DEF_CAP.Text = "10000"
-                ' An address that does not fit a register: reported with its panel and parameter.
-                f.RS485_DIR.Text = "70000"
-                f.butUpload.PerformClick()
+                ' An address that does not fit a register, above or below: reported with its panel
+                ' and parameter.
+                For Each valor In {"70000", "-40000"}
+                    f.RS485_DIR.Text = valor
+                    f.butUpload.PerformClick()
+                Next
                 direccion.AddRange(Ui.Mensajes) : Ui.Mensajes.Clear()
                 f.RS485_DIR.Text = "5"
                 ' A device that is not writable refuses the capacity.
@@ -211,10 +215,15 @@ Public Class ConnectionTests
                 protegido.AddRange(Ui.Mensajes) : Ui.Mensajes.Clear()
                 colorProtegido = f.DEF_CAP.BackColor
                 orden = eq.Holding(1000)
+                ' A zero below the 32-bit signed range: reported before anything is sent.
+                f.CAL1_ZERO.Text = "-3000000000"
+                f.butUpload.PerformClick()
+                cero.AddRange(Ui.Mensajes) : Ui.Mensajes.Clear()
             End Sub)
         Assert.Equal({SWIFT.My.Resources.textos.DosageRelayRepeated & vbCrLf & SWIFT.My.Resources.textos.DosageInputsRepeated & vbCrLf}, repetidos)
         Assert.Equal({SWIFT.My.Resources.textos.ErrMaxDivisiones}, divisiones)
-        Assert.Equal({SWIFT.My.Resources.textos.ErrWriteParam & vbCrLf & SWIFT.My.Resources.textos.ErrWriteParamPanelError & "RS-485 port" & vbCrLf & SWIFT.My.Resources.textos.ErrWriteParamParameterError & "Address"}, direccion)
+        Assert.Equal(Enumerable.Repeat(SWIFT.My.Resources.textos.ErrWriteParam & vbCrLf & SWIFT.My.Resources.textos.ErrWriteParamPanelError & "RS-485 port" & vbCrLf & SWIFT.My.Resources.textos.ErrWriteParamParameterError & "Address", 2), direccion)
+        Assert.StartsWith(SWIFT.My.Resources.textos.ErrWriteParam & vbCrLf, Assert.Single(cero))
         Assert.Equal({SWIFT.My.Resources.textos.ErrPermisosWriteParam}, protegido)
         Assert.Equal(Color.LightGray, colorProtegido)
         Assert.Equal(10000, eq.Holding(1199) * 65536 + eq.Holding(1200))

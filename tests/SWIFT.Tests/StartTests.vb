@@ -37,18 +37,26 @@ Public Class StartTests
 
     <Fact>
     Public Sub ChoosingSpanishChangesTextsTitleAndSavedSetting()
-        Dim boton As String = Nothing, titulo As String = Nothing, mensaje As String = Nothing
+        Dim boton As String = Nothing, titulo As String = Nothing, mensaje As String = Nothing, leer As String = Nothing
         Ui.Run(Sub() EnPantallaInicio("en",
             Sub(f)
                 f.cmbIdioma.SelectedIndex = 1
                 boton = f.butCalibracion.Text
                 titulo = f.Text
                 mensaje = SWIFT.My.Resources.textos.Conectado
+                ' The configuration form opened at once is the one rebuilt in Spanish.
+                Ui.CuandoAbra(Of FrmPrincipal)(
+                    Sub(p)
+                        leer = p.butLeer.Text
+                        p.Close()
+                    End Sub)
+                f.butCalibracion.PerformClick()
             End Sub))
         Assert.Equal("Configuración y calibración", boton)
         Assert.StartsWith("Pantalla Principal - SWIFT PC  Versión ", titulo)
         Assert.Equal("es-ES", SWIFT.My.MySettings.Default.Idioma)
         Assert.NotEqual("Connected", mensaje)
+        Assert.Equal("Leer", leer)
     End Sub
 
     <Fact>
