@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports SWIFT
 Imports SwiftDevice
 
-''' <summary>Jobs 22 to 25: the firmware update form FormBootLoader, opened with the start screen's butBootLoader.</summary>
+''' <summary>The firmware update form FormBootLoader, opened with the start screen's butBootLoader.</summary>
 Public Class BootLoaderTests
     Implements IDisposable
 

@@ -5,7 +5,7 @@ Imports SwiftDevice
 Imports Textos = SWIFT.My.Resources.textos
 
 ''' <summary>
-''' Jobs 13 to 18: zero, span, theoretical and fine span calibration, the analog output adjustment
+''' Zero, span, theoretical and fine span calibration, the analog output adjustment
 ''' and the software seal, run from FrmPrincipal's buttons against the indicator's stand-in, and
 ''' the refusals and device errors they rest on.
 ''' </summary>

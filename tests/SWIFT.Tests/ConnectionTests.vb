@@ -2,7 +2,7 @@ Imports SWIFT
 Imports SwiftDevice
 
 ''' <summary>
-''' Jobs 8, 9, 10 and 20: connect, read, write, disconnect and reconnect on FrmPrincipal against
+''' Connect, read, write, disconnect and reconnect on FrmPrincipal against
 ''' the indicator's stand-in, and the rules they rest on.
 ''' </summary>
 Public Class ConnectionTests

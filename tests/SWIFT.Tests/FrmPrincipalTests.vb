@@ -5,7 +5,7 @@ Imports System.Xml
 Imports SWIFT
 
 ''' <summary>
-''' Jobs 5, 6, 7, 11, 12 and 21: the configuration form without a device (tree, columns, language,
+''' The configuration form without a device (tree, columns, language,
 ''' port menu, files, printing, help and notes) and the rules its files rest on.
 ''' </summary>
 Public Class FrmPrincipalTests

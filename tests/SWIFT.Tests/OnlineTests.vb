@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports SWIFT
 
-''' <summary>Job 19: the online view (FormONLINE) and the two ways back from it.</summary>
+''' <summary>The online view (FormONLINE) and the two ways back from it.</summary>
 Public Class OnlineTests
 
     ''' <summary>

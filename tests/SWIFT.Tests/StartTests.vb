@@ -3,7 +3,7 @@ Imports SWIFT
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-''' <summary>Jobs 1 to 4: the start, the language of the start screen, About and Exit.</summary>
+''' <summary>The start, the language of the start screen, About and Exit.</summary>
 Public Class StartTests
 
     ''' <summary>
