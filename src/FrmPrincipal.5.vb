@@ -202,6 +202,8 @@ Partial Public Class FrmPrincipal
                     End If
                 End If
             Else
+                ' Bits 0 to 3 light the stable, zero, net and PT lamps in that order, as FormONLINE's
+                ' status word lights the same four lamps in reverse order.
                 DisplayText(iVal, MODE_SP, LED_ZERO, LED_STABLE, LED_PT, iDecimalOn)
             End If
 
