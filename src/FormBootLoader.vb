@@ -903,14 +903,14 @@ Public Class FormBootLoader
 
             '1) Programem les primeres 2 pàgines (la de VECTORS, i la del BOOTLOADER + NUMERO DE SERIE)
 
-            bResult = ProgFlashBlock(PuertoSerie, OffSetFirmw + 0, addressInicial2, CLng(1024), SeqCounter, txtInfo, Fitxer, ContadorBytesGrabados, bBinariSize)
+            bResult = ProgFlashBlock(PuertoSerie, OffSetFirmw + 0, addressInicial2, 1024, SeqCounter, txtInfo, Fitxer, ContadorBytesGrabados, bBinariSize)
             If bResult <> 1 Then
                 MsgBox(My.Resources.textos.ErrGen + vbCrLf + My.Resources.textos.ErrorCode & bResult & vbCrLf, MsgBoxStyle.Critical)
                 EnableAllButtons()
                 Exit Sub
             End If
 
-            bResult = VerifyDataWrited(PuertoSerie, Fitxer, OffSetFirmw + 0, addressInicial2, CLng(1024))
+            bResult = VerifyDataWrited(PuertoSerie, Fitxer, OffSetFirmw + 0, addressInicial2, 1024)
             If bResult <> 1 Then
                 txtInfo.Text &= (My.Resources.textos.VerifError + vbCrLf)
                 MsgBox(GetVerificationErrorText(bResult), MsgBoxStyle.Critical)

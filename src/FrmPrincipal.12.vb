@@ -268,7 +268,7 @@ Partial Public Class FrmPrincipal
         frm.Close()
 
         ' The receive timeout is set to 150 only on success; the error exits leave it as it was.
-        SmrnControl1.RcvTimeout = CStr(150)
+        SmrnControl1.RcvTimeout = 150
         Me.Enabled = True
         TimerDisplay.Enabled = True
     End Sub

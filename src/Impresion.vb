@@ -177,8 +177,6 @@ Public Module Impresion
                     Dim rectF As New RectangleF(0, 0, 32000, 32000)
                     Dim ranges(1) As CharacterRange
                     ranges(0) = New CharacterRange(0, Texto.Length)
-                    Dim Regions(1) As Region
-                    Regions(0) = New Region()
                     fmt.SetMeasurableCharacterRanges(ranges)
                     Dim medidas As Region() = _
                     PrintPageEventArgs.Graphics.MeasureCharacterRanges( _
@@ -188,7 +186,6 @@ Public Module Impresion
                     For Each medida As Region In medidas
                         medida.Dispose()
                     Next
-                    Regions(0).Dispose()
                     ' Uses Right rather than Width, so any left offset before the first glyph is
                     ' counted.
                     ret = rectF.Right
