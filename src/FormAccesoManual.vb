@@ -146,12 +146,12 @@ Public Class FormAccesoManual
         Loop
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSalir.Click
+    Private Sub butSalir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSalir.Click
         Me.Close()
     End Sub
 
 #Region "Métodos"
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCalibracion.Click
+    Private Sub butCalibracion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCalibracion.Click
         Dim timerInicio As Double = Environment.TickCount()
         Dim LocalFormPrincipal As FrmPrincipal
         
@@ -169,7 +169,7 @@ Public Class FormAccesoManual
         Me.Visible = True
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBootLoader.Click
+    Private Sub butBootLoader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butBootLoader.Click
         Dim LocalFormBootLoader As New FormBootLoader
         Me.Visible = False
         LocalFormBootLoader.ShowDialog()

@@ -432,7 +432,7 @@ Partial Public Class FrmPrincipal
 #End Region
 
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles butUpload.Click
+    Private Sub butUpload_Click(sender As System.Object, e As System.EventArgs) Handles butUpload.Click
         If Not bTestConexionConEquipo() Then
             MsgBox(My.Resources.textos.ErrCom, MsgBoxStyle.Critical, My.Resources.textos.AtenciónError)
             Exit Sub
