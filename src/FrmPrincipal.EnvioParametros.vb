@@ -362,8 +362,7 @@ Exit_SetControlesModBus:
                 Dim texto As String
                 texto = ListaValoresTextBox.Item(nameTB)
                 'Função para converter 
-                m_RegArray(0) = CUShort((CLng(texto) >> 16) And &HFFFF)
-                m_RegArray(1) = CUShort(CLng(texto) And &HFFFF)
+                vCargarLongStringToMB_Regs(texto)
             Else
                 m_RegArray(0) = CUShort(CAL1_LINC.Text)
             End If
@@ -391,8 +390,7 @@ Exit_SetControlesModBus:
                 Dim texto As String
                 texto = ListaValoresTextBox.Item(nameTB)
                 'Funçao para converter...
-                m_RegArray(0) = CUShort((CLng(texto) >> 16) And &HFFFF)
-                m_RegArray(1) = CUShort(CLng(texto) And &HFFFF)
+                vCargarLongStringToMB_Regs(texto)
             Else
                 m_RegArray(0) = CUShort(CAL1_LINI.Text)
             End If
