@@ -590,21 +590,16 @@ Partial Public Class FrmPrincipal
         m_NumRegs = 1
 
         m_RegArray(0) = Ordre.LeerNomStationName
-        If Not UploadParametro() Then
-            MsgBox(My.Resources.textos.ErrCom, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.textos.AtenciónError)
-            Cargando = False
-            SmrnControl1.RcvTimeout = 150
-            Me.TimerDisplay.Enabled = True
-            Cursor.Current = Cursors.Default
-            Return False
+        ' A failed command write leaves its own status in nStatus, so it is reported below like a
+        ' failed read.
+        If UploadParametro() Then
+            m_NumRegs = 1
+            ' Register 1003 holds the result of the command just sent.
+            m_StartReg = 1003
+
+            ' Read the data
+            nStatus = SmrnControl1.MbReadHoldingRegs(m_SlaveAddress, m_StartReg, m_NumRegs, m_RegArray)
         End If
-
-        m_NumRegs = 1
-        ' Register 1003 holds the result of the command just sent.
-        m_StartReg = 1003
-
-        ' Read the data
-        nStatus = SmrnControl1.MbReadHoldingRegs(m_SlaveAddress, m_StartReg, m_NumRegs, m_RegArray)
         If nStatus <> SMRNControl.MB_STATUS.MB_SUCCESS Then
             MsgBox(My.Resources.textos.ErrCom, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, My.Resources.textos.AtenciónError)
             Cargando = False
