@@ -116,11 +116,6 @@ Public Class GestionArchivos
 
     Public Function getParametro(ByVal Nodo As String, ByVal Clave As String) As String
 
-        ' With no file name and nothing set in memory, there is nothing to read back.
-        If ficheroXMLconfig = "" AndAlso config.SelectSingleNode("Configuracion") Is Nothing Then
-            Return ""
-        End If
-
         Nodo = XmlConvert.EncodeLocalName(Encode(Nodo))
         Clave = XmlConvert.EncodeLocalName(Encode(Clave))
 
