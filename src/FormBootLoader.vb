@@ -1717,6 +1717,7 @@ FinalizarFirmware:
         If iError <> 1 Then
 
             MsgBox(My.Resources.textos.ConError, MsgBoxStyle.Critical)
+            Return comErroresR.WF_FAIL
 
         Else
             If Not PuertoSerie.IsOpen Then

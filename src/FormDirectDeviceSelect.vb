@@ -33,7 +33,7 @@ Public Class FormDirectDeviceSelect
     ''' <summary>
     ''' Opens the port, checks the PIN format, then tries the one search method whose radio button
     ''' is checked. Any runtime error jumps to ErrBuscarEquipo. Returns True only when a serial
-    ''' number was read back.
+    ''' number was read back and a required PIN was not refused.
     ''' </summary>
     Private Function BuscarEquipo() As Boolean
         Dim i As Integer
@@ -199,6 +199,7 @@ PinFormatoIncorrecto:
         Exit Function
 PININcorrecto:
         MsgBox(My.Resources.textos.PIN_Incorrecto, MsgBoxStyle.Critical, My.Resources.textos.AtenciónError)
+        BuscarEquipo = False
         Exit Function
 
     End Function

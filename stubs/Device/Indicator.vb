@@ -30,6 +30,9 @@ Public Class Indicator
     Public BootMode As Boolean
     ''' <summary>Bootloader installed ("I" reports it), set by "G".</summary>
     Public BootRunning As Boolean
+    ''' <summary>Still at work: a command written to 1000 gets exception 6 (busy) and the
+    ''' bootloader's "W" a NAK. Reset clears it.</summary>
+    Public Busy As Boolean
 
     Private Const Version As String = "1.0070.0"
     Private PinOk As Boolean
@@ -75,7 +78,7 @@ Public Class Indicator
             Input(999) = 11               ' protection: writable, CAL switch open, seal button allowed
             Put(Input, 1000, 264, &H108)  ' parameter version; hardware: PROFINET, fourth output
             Raw = 101234
-            Remote = False : Online = False : BootMode = False : BootRunning = False
+            Remote = False : Online = False : BootMode = False : BootRunning = False : Busy = False
             PinOk = False : ZeroKey = 0 : Tare = 0 : Writing = False
         End SyncLock
     End Sub
@@ -176,6 +179,7 @@ Public Class Indicator
             If fn = 6 Then n = 1
             If n < 1 OrElse n > 125 OrElse (fn = 16 AndAlso (n > 123 OrElse f(6) <> 2 * n)) Then Return WithCrc(New Byte() {slave, fn Or &H80, 3})
             If a + n > 10000 Then Return WithCrc(New Byte() {slave, fn Or &H80, 2})
+            If Busy AndAlso fn <> 3 AndAlso fn <> 4 AndAlso a <= 1000 AndAlso a + n > 1000 Then Return WithCrc(New Byte() {slave, fn Or &H80, 6})
             ' Definition and calibration (1199-1263) are refused unless 999 says writable (bit 0
             ' set, bit 2 clear).
             If fn <> 3 AndAlso fn <> 4 AndAlso a <= 1263 AndAlso a + n > 1199 AndAlso (Input(999) And 5) <> 1 Then Return WithCrc(New Byte() {slave, fn Or &H80, 4})
@@ -388,6 +392,7 @@ Public Class Indicator
                     Flash(CInt(i)) = &HFF
                 Next
             Case "W"c
+                If Busy Then Return Finish(r, False, pseudo)
                 WriteAddr = arg : Writing = True : LastSeq = -1
             Case "C"c
                 SumStart = arg

@@ -62,18 +62,24 @@ Public Class BootLoaderTests
         b.butExaminar.PerformClick()
     End Sub
 
-    ''' <summary>Search device: FormDirectDeviceSelect by serial number with the PIN, then Accept.</summary>
-    Private Shared Sub Buscar(ByVal b As FormBootLoader, ByVal pin As String)
+    ''' <summary>
+    ''' Search device: FormDirectDeviceSelect by serial number with the PIN, then Accept, or, when
+    ''' Accept stays disabled, the window's close box. Returns whether Accept was enabled.
+    ''' </summary>
+    Private Shared Function Buscar(ByVal b As FormBootLoader, ByVal pin As String) As Boolean
+        Dim aceptar As Boolean
         Ui.CuandoAbra(Of FormDirectDeviceSelect)(
             Sub(s)
                 s.rbAccessBySNR.Checked = True
                 s.txtSNR.Text = "12345678"
                 s.txtPIN_Access.Text = pin
                 s.butAcceder.PerformClick()
-                s.butACEPTAR.PerformClick()
+                aceptar = s.butACEPTAR.Enabled
+                If aceptar Then s.butACEPTAR.PerformClick() Else s.Close()
             End Sub)
         b.butRemoteSearch.PerformClick()
-    End Sub
+        Return aceptar
+    End Function
 
     Private Shared Function Flash(ByVal equipo As Indicator, ByVal largo As Integer) As Byte()
         SyncLock equipo
@@ -177,6 +183,25 @@ Public Class BootLoaderTests
     End Sub
 
     <Fact>
+    Public Sub WriteRefusedByTheDeviceStopsTheUpdate()
+        Dim equipo As Indicator = Dispositivo.Equipo()
+        equipo.Busy = True
+        Declaraciones.RemoteSNRSelected = 0
+        Dim nombre As String = Archivo(Firmware("AV00"))
+        Dim info As String = Nothing
+        Dim mensajes = EnBootLoader(
+            Sub(b)
+                ElegirArchivo(b, nombre)
+                b.butActualizar.PerformClick()
+                info = b.txtInfo.Text
+            End Sub)
+        Assert.Equal(2, mensajes.Count)
+        Assert.Equal(SWIFT.My.Resources.textos.ConError, mensajes(0))
+        Assert.StartsWith(SWIFT.My.Resources.textos.ErrGen, mensajes(1))
+        Assert.DoesNotContain(SWIFT.My.Resources.textos.UpdateOK, info)
+    End Sub
+
+    <Fact>
     Public Sub SearchShowsTheDeviceFound()
         Dim equipo As Indicator = Dispositivo.Equipo()
         Dim datos As String = Nothing, visible As Boolean
@@ -233,13 +258,15 @@ Public Class BootLoaderTests
     Public Sub UpdateWithAWrongPinIsRefused()
         Dim equipo As Indicator = Dispositivo.Equipo()
         Dim nombre As String = Archivo(Firmware("AV00"))
+        Dim aceptar As Boolean = True
         Dim mensajes = EnBootLoader(
             Sub(b)
-                Buscar(b, "4321")
+                aceptar = Buscar(b, "4321")
                 ElegirArchivo(b, nombre)
                 Ui.Mensajes.Clear()
                 b.butActualizar.PerformClick()
             End Sub)
+        Assert.False(aceptar)
         Assert.Equal({SWIFT.My.Resources.textos.PIN_Incorrecto & vbCrLf}, mensajes)
         Assert.False(equipo.BootMode)
         Assert.All(Flash(equipo, 2048), Sub(x) Assert.Equal(&HFF, x))
