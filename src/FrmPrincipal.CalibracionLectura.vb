@@ -56,7 +56,17 @@ Partial Public Class FrmPrincipal
                 SmrnControl1.RcvTimeout = 3000
                 Cursor.Current = Cursors.WaitCursor
 
-                UploadParametro()
+                If UploadParametro() = 0 Then
+                    Activate()
+                    myFrm.Close()
+                    MsgBox(My.Resources.textos.ErrCom, MsgBoxStyle.Exclamation, My.Resources.textos.AtenciónError)
+                    Cargando = False
+                    TimerDisplay.Enabled = True
+                    Cursor.Current = Cursors.Default
+                    SmrnControl1.RcvTimeout = 150
+                    Me.Enabled = True
+                    Exit Sub
+                End If
 
                 ' Register 1000 takes the command value set above, and register 1003 is polled for
                 ' its result. An SMRN_ERROR_CAL_MODE answer counts as "not finished yet" and
@@ -718,7 +728,14 @@ Partial Public Class FrmPrincipal
         m_NumRegs = 1
         m_RegArray(0) = 32
 
-        UploadParametro()
+        If UploadParametro() = 0 Then
+            MsgBox(My.Resources.textos.ErrCom, MsgBoxStyle.Exclamation, My.Resources.textos.AtenciónError)
+            Cargando = False
+            SmrnControl1.RcvTimeout = 150
+            TimerDisplay.Enabled = True
+            Cursor.Current = Cursors.Default
+            Return False
+        End If
 
         Do
             m_NumRegs = 1

@@ -99,7 +99,7 @@ Public Class CalibrationTests
     Public Sub ZeroTakesTheEmptyScaleAsZeroFromBothPanels()
         Dim eq As Indicator = Dispositivo.Equipo()
         eq.Raw = 100700
-        Dim progreso As List(Of String) = Nothing, cero As String = "", ceroTeorica As String = ""
+        Dim progreso As List(Of String) = Nothing, cero As String = "", ceroTeorica As String = "", ceroOcupado As String = ""
         Dim mensajes = EnPanel("NodoCAL1",
             Sub(f)
                 progreso = Durante(Sub() f.butZero.PerformClick())
@@ -108,11 +108,17 @@ Public Class CalibrationTests
                 f.arbol.SelectedNode = f.arbol.Nodes.Find("NodoCAL2", True)(0)
                 f.butCalibrarCeroNumerica.PerformClick()
                 ceroTeorica = f.CAL1_ZERO.Text
+                ' A device that refuses the command, with the last zero's success still in 1003.
+                eq.Busy = True
+                eq.Raw = 100500
+                f.butCalibrarCeroNumerica.PerformClick()
+                ceroOcupado = f.CAL1_ZERO.Text
             End Sub)
-        Assert.Equal({Textos.VerificarNoPeso, Textos.CalibracionExito, Textos.VerificarNoPeso, Textos.CalibracionExito}, mensajes)
+        Assert.Equal({Textos.VerificarNoPeso, Textos.CalibracionExito, Textos.VerificarNoPeso, Textos.CalibracionExito, Textos.VerificarNoPeso, Textos.ErrCom}, mensajes)
         Assert.Contains(Textos.RealizandoZero, progreso)
         Assert.Equal("100700", cero)
         Assert.Equal("100300", ceroTeorica)
+        Assert.Equal("100300", ceroOcupado)
         Assert.Equal(100300, Reg32(eq.Holding, 1239))
     End Sub
 

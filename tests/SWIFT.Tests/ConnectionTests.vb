@@ -121,6 +121,7 @@ Public Class ConnectionTests
         Dim eq As Indicator = Dispositivo.Equipo()
         eq.Input(1001) = &H100   ' no fieldbus, so saving is the last command
         Dim color As Color, texto As String = "", orden As Integer, sinCambio As Integer, todos As Integer
+        Dim ocupado As New List(Of String)
         EnFormulario(
             Sub(f)
                 Ui.Respuesta = DialogResult.Yes   ' read the device's parameters on connecting
@@ -137,6 +138,12 @@ Public Class ConnectionTests
                 If f.cmbOptUpload.Visible Then f.cmbOptUpload.SelectedIndex = 1
                 f.butUpload.PerformClick()
                 todos = eq.Holding(1066)
+                ' A device that refuses to save the DP sent with all parameters, with the last
+                ' save's success still in 1003.
+                eq.Busy = True
+                Ui.Mensajes.Clear()
+                f.butUpload.PerformClick()
+                ocupado.AddRange(Ui.Mensajes)
             End Sub)
         Assert.Equal(30000, eq.Holding(1199) * 65536 + eq.Holding(1200))
         Assert.Equal(32, orden)
@@ -144,6 +151,7 @@ Public Class ConnectionTests
         Assert.Equal("2000", texto)
         Assert.Equal(SystemColors.Window, color)
         Assert.Equal(2000, todos)
+        Assert.Equal({SWIFT.My.Resources.textos.ErrCom, SWIFT.My.Resources.textos.ErrWriteParam}, ocupado)
     End Sub
 
     <Fact>
