@@ -7,7 +7,7 @@ Partial Class FrmPrincipal
 	<System.Diagnostics.DebuggerStepThrough()>  _
 	Private Sub InitializeComponentPart3()
 		Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FrmPrincipal))
-		Me.APPLIFILL_INPUTSTART.DropDownWidth = IntervaloTimerEquipo
+		Me.APPLIFILL_INPUTSTART.DropDownWidth = 200
 		Me.APPLIFILL_INPUTSTART.FormattingEnabled = True
 		Me.APPLIFILL_INPUTSTART.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INPUTSTART.Items"), resources.GetString("APPLIFILL_INPUTSTART.Items1"), resources.GetString("APPLIFILL_INPUTSTART.Items2"), resources.GetString("APPLIFILL_INPUTSTART.Items3")})
 		resources.ApplyResources(Me.APPLIFILL_INPUTSTART, "APPLIFILL_INPUTSTART")
@@ -17,7 +17,7 @@ Partial Class FrmPrincipal
 		Me.dispAPPLIFILL_TYPE.BackColor = System.Drawing.Color.Transparent
 		Me.dispAPPLIFILL_TYPE.Name = "dispAPPLIFILL_TYPE"
 		Me.dispAPPLIFILL_TYPE.Tag = "E#1"
-		Me.APPLIFILL_TYPE.DropDownWidth = IntervaloTimerEquipo
+		Me.APPLIFILL_TYPE.DropDownWidth = 200
 		Me.APPLIFILL_TYPE.FormattingEnabled = True
 		Me.APPLIFILL_TYPE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_TYPE.Items"), resources.GetString("APPLIFILL_TYPE.Items1"), resources.GetString("APPLIFILL_TYPE.Items2")})
 		resources.ApplyResources(Me.APPLIFILL_TYPE, "APPLIFILL_TYPE")
@@ -284,7 +284,7 @@ Partial Class FrmPrincipal
 		resources.ApplyResources(Me.APPLICHECK_TRIGGER, "APPLICHECK_TRIGGER")
 		Me.APPLICHECK_TRIGGER.Name = "APPLICHECK_TRIGGER"
 		Me.APPLICHECK_TRIGGER.Tag = "TXTPARAM#2NUM#1405#2#100##DP"
-		Me.APPLICHECK_START.DropDownWidth = IntervaloTimerEquipo
+		Me.APPLICHECK_START.DropDownWidth = 200
 		Me.APPLICHECK_START.FormattingEnabled = True
 		Me.APPLICHECK_START.Items.AddRange(New Object() {resources.GetString("APPLICHECK_START.Items"), resources.GetString("APPLICHECK_START.Items1"), resources.GetString("APPLICHECK_START.Items2"), resources.GetString("APPLICHECK_START.Items3")})
 		resources.ApplyResources(Me.APPLICHECK_START, "APPLICHECK_START")
@@ -546,7 +546,7 @@ Partial Class FrmPrincipal
 		resources.ApplyResources(Me.SD3_REL, "SD3_REL")
 		Me.SD3_REL.Name = "SD3_REL"
 		Me.SD3_REL.Tag = "CMBPARAM#NUM#1112#3"
-		Me.SD3_TYPE.DropDownWidth = IntervaloTimerEquipo
+		Me.SD3_TYPE.DropDownWidth = 200
 		Me.SD3_TYPE.FormattingEnabled = True
 		Me.SD3_TYPE.Items.AddRange(New Object() {resources.GetString("SD3_TYPE.Items"), resources.GetString("SD3_TYPE.Items1"), resources.GetString("SD3_TYPE.Items2"), resources.GetString("SD3_TYPE.Items3"), resources.GetString("SD3_TYPE.Items4"), resources.GetString("SD3_TYPE.Items5"), resources.GetString("SD3_TYPE.Items6"), resources.GetString("SD3_TYPE.Items7"), resources.GetString("SD3_TYPE.Items8"), resources.GetString("SD3_TYPE.Items9"), resources.GetString("SD3_TYPE.Items10"), resources.GetString("SD3_TYPE.Items11"), resources.GetString("SD3_TYPE.Items12"), resources.GetString("SD3_TYPE.Items13"), resources.GetString("SD3_TYPE.Items14"), resources.GetString("SD3_TYPE.Items15")})
 		resources.ApplyResources(Me.SD3_TYPE, "SD3_TYPE")
@@ -674,7 +674,7 @@ Partial Class FrmPrincipal
 		resources.ApplyResources(Me.SD1_REL, "SD1_REL")
 		Me.SD1_REL.Name = "SD1_REL"
 		Me.SD1_REL.Tag = "CMBPARAM#NUM#1072#3"
-		Me.SD1_TYPE.DropDownWidth = IntervaloTimerEquipo
+		Me.SD1_TYPE.DropDownWidth = 200
 		Me.SD1_TYPE.FormattingEnabled = True
 		Me.SD1_TYPE.Items.AddRange(New Object() {resources.GetString("SD1_TYPE.Items"), resources.GetString("SD1_TYPE.Items1"), resources.GetString("SD1_TYPE.Items2"), resources.GetString("SD1_TYPE.Items3"), resources.GetString("SD1_TYPE.Items4"), resources.GetString("SD1_TYPE.Items5"), resources.GetString("SD1_TYPE.Items6"), resources.GetString("SD1_TYPE.Items7"), resources.GetString("SD1_TYPE.Items8"), resources.GetString("SD1_TYPE.Items9"), resources.GetString("SD1_TYPE.Items10"), resources.GetString("SD1_TYPE.Items11"), resources.GetString("SD1_TYPE.Items12"), resources.GetString("SD1_TYPE.Items13"), resources.GetString("SD1_TYPE.Items14"), resources.GetString("SD1_TYPE.Items15")})
 		resources.ApplyResources(Me.SD1_TYPE, "SD1_TYPE")
@@ -802,7 +802,7 @@ Partial Class FrmPrincipal
 		resources.ApplyResources(Me.SD4_REL, "SD4_REL")
 		Me.SD4_REL.Name = "SD4_REL"
 		Me.SD4_REL.Tag = "CMBPARAM#NUM#2962#3"
-		Me.SD4_TYPE.DropDownWidth = IntervaloTimerEquipo
+		Me.SD4_TYPE.DropDownWidth = 200
 		Me.SD4_TYPE.FormattingEnabled = True
 		Me.SD4_TYPE.Items.AddRange(New Object() {resources.GetString("SD4_TYPE.Items"), resources.GetString("SD4_TYPE.Items1"), resources.GetString("SD4_TYPE.Items2"), resources.GetString("SD4_TYPE.Items3"), resources.GetString("SD4_TYPE.Items4"), resources.GetString("SD4_TYPE.Items5"), resources.GetString("SD4_TYPE.Items6"), resources.GetString("SD4_TYPE.Items7"), resources.GetString("SD4_TYPE.Items8"), resources.GetString("SD4_TYPE.Items9"), resources.GetString("SD4_TYPE.Items10"), resources.GetString("SD4_TYPE.Items11"), resources.GetString("SD4_TYPE.Items12"), resources.GetString("SD4_TYPE.Items13"), resources.GetString("SD4_TYPE.Items14"), resources.GetString("SD4_TYPE.Items15")})
 		resources.ApplyResources(Me.SD4_TYPE, "SD4_TYPE")

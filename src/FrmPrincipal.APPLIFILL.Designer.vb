@@ -20,7 +20,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_INITIALFUNC, "LabelAPPLIFILL_INITIALFUNC")
         Me.LabelAPPLIFILL_INITIALFUNC.Name = "LabelAPPLIFILL_INITIALFUNC"
         Me.LabelAPPLIFILL_INITIALFUNC.Tag = "6"
-        Me.APPLIFILL_INITIALFUNC.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_INITIALFUNC.DropDownWidth = 200
         Me.APPLIFILL_INITIALFUNC.FormattingEnabled = True
         Me.APPLIFILL_INITIALFUNC.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INITIALFUNC.Items"), resources.GetString("APPLIFILL_INITIALFUNC.Items1"), resources.GetString("APPLIFILL_INITIALFUNC.Items2"), resources.GetString("APPLIFILL_INITIALFUNC.Items3"), resources.GetString("APPLIFILL_INITIALFUNC.Items4")})
         resources.ApplyResources(Me.APPLIFILL_INITIALFUNC, "APPLIFILL_INITIALFUNC")
@@ -63,7 +63,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_TRIGGER, "LabelAPPLIFILL_TRIGGER")
         Me.LabelAPPLIFILL_TRIGGER.Name = "LabelAPPLIFILL_TRIGGER"
         Me.LabelAPPLIFILL_TRIGGER.Tag = "1"
-        Me.APPLIFILL_TRIGGER.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_TRIGGER.DropDownWidth = 200
         Me.APPLIFILL_TRIGGER.FormattingEnabled = True
         Me.APPLIFILL_TRIGGER.Items.AddRange(New Object() {resources.GetString("APPLIFILL_TRIGGER.Items"), resources.GetString("APPLIFILL_TRIGGER.Items1"), resources.GetString("APPLIFILL_TRIGGER.Items2"), resources.GetString("APPLIFILL_TRIGGER.Items3")})
         resources.ApplyResources(Me.APPLIFILL_TRIGGER, "APPLIFILL_TRIGGER")
@@ -428,7 +428,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_ENDFUNC, "LabelAPPLIFILL_ENDFUNC")
         Me.LabelAPPLIFILL_ENDFUNC.Name = "LabelAPPLIFILL_ENDFUNC"
         Me.LabelAPPLIFILL_ENDFUNC.Tag = "5"
-        Me.APPLIFILL_ENDFUNC.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_ENDFUNC.DropDownWidth = 200
         Me.APPLIFILL_ENDFUNC.FormattingEnabled = True
         Me.APPLIFILL_ENDFUNC.Items.AddRange(New Object() {resources.GetString("APPLIFILL_ENDFUNC.Items"), resources.GetString("APPLIFILL_ENDFUNC.Items1"), resources.GetString("APPLIFILL_ENDFUNC.Items2"), resources.GetString("APPLIFILL_ENDFUNC.Items3"), resources.GetString("APPLIFILL_ENDFUNC.Items4")})
         resources.ApplyResources(Me.APPLIFILL_ENDFUNC, "APPLIFILL_ENDFUNC")
@@ -461,7 +461,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_ERRORTYPE, "LabelAPPLIFILL_ERRORTYPE")
         Me.LabelAPPLIFILL_ERRORTYPE.Name = "LabelAPPLIFILL_ERRORTYPE"
         Me.LabelAPPLIFILL_ERRORTYPE.Tag = "2"
-        Me.APPLIFILL_ERRORTYPE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_ERRORTYPE.DropDownWidth = 200
         Me.APPLIFILL_ERRORTYPE.FormattingEnabled = True
         Me.APPLIFILL_ERRORTYPE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_ERRORTYPE.Items"), resources.GetString("APPLIFILL_ERRORTYPE.Items1")})
         resources.ApplyResources(Me.APPLIFILL_ERRORTYPE, "APPLIFILL_ERRORTYPE")
@@ -515,7 +515,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELENDCYCLE, "LabelAPPLIFILL_RELENDCYCLE")
         Me.LabelAPPLIFILL_RELENDCYCLE.Name = "LabelAPPLIFILL_RELENDCYCLE"
         Me.LabelAPPLIFILL_RELENDCYCLE.Tag = "9"
-        Me.APPLIFILL_RELENDCYCLE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELENDCYCLE.DropDownWidth = 200
         Me.APPLIFILL_RELENDCYCLE.FormattingEnabled = True
         Me.APPLIFILL_RELENDCYCLE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELENDCYCLE.Items"), resources.GetString("APPLIFILL_RELENDCYCLE.Items1"), resources.GetString("APPLIFILL_RELENDCYCLE.Items2"), resources.GetString("APPLIFILL_RELENDCYCLE.Items3"), resources.GetString("APPLIFILL_RELENDCYCLE.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELENDCYCLE, "APPLIFILL_RELENDCYCLE")
@@ -528,7 +528,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELUNLOAD, "LabelAPPLIFILL_RELUNLOAD")
         Me.LabelAPPLIFILL_RELUNLOAD.Name = "LabelAPPLIFILL_RELUNLOAD"
         Me.LabelAPPLIFILL_RELUNLOAD.Tag = "8"
-        Me.APPLIFILL_RELUNLOAD.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELUNLOAD.DropDownWidth = 200
         Me.APPLIFILL_RELUNLOAD.FormattingEnabled = True
         Me.APPLIFILL_RELUNLOAD.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELUNLOAD.Items"), resources.GetString("APPLIFILL_RELUNLOAD.Items1"), resources.GetString("APPLIFILL_RELUNLOAD.Items2"), resources.GetString("APPLIFILL_RELUNLOAD.Items3"), resources.GetString("APPLIFILL_RELUNLOAD.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELUNLOAD, "APPLIFILL_RELUNLOAD")
@@ -541,7 +541,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYB, "LabelAPPLIFILL_RELAYB")
         Me.LabelAPPLIFILL_RELAYB.Name = "LabelAPPLIFILL_RELAYB"
         Me.LabelAPPLIFILL_RELAYB.Tag = "7"
-        Me.APPLIFILL_RELAYB.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYB.DropDownWidth = 200
         Me.APPLIFILL_RELAYB.FormattingEnabled = True
         Me.APPLIFILL_RELAYB.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYB.Items"), resources.GetString("APPLIFILL_RELAYB.Items1"), resources.GetString("APPLIFILL_RELAYB.Items2"), resources.GetString("APPLIFILL_RELAYB.Items3"), resources.GetString("APPLIFILL_RELAYB.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYB, "APPLIFILL_RELAYB")
@@ -554,7 +554,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYA, "LabelAPPLIFILL_RELAYA")
         Me.LabelAPPLIFILL_RELAYA.Name = "LabelAPPLIFILL_RELAYA"
         Me.LabelAPPLIFILL_RELAYA.Tag = "6"
-        Me.APPLIFILL_RELAYA.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYA.DropDownWidth = 200
         Me.APPLIFILL_RELAYA.FormattingEnabled = True
         Me.APPLIFILL_RELAYA.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYA.Items"), resources.GetString("APPLIFILL_RELAYA.Items1"), resources.GetString("APPLIFILL_RELAYA.Items2"), resources.GetString("APPLIFILL_RELAYA.Items3"), resources.GetString("APPLIFILL_RELAYA.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYA, "APPLIFILL_RELAYA")
@@ -567,7 +567,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYERROR, "LabelAPPLIFILL_RELAYERROR")
         Me.LabelAPPLIFILL_RELAYERROR.Name = "LabelAPPLIFILL_RELAYERROR"
         Me.LabelAPPLIFILL_RELAYERROR.Tag = "5"
-        Me.APPLIFILL_RELAYERROR.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYERROR.DropDownWidth = 200
         Me.APPLIFILL_RELAYERROR.FormattingEnabled = True
         Me.APPLIFILL_RELAYERROR.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYERROR.Items"), resources.GetString("APPLIFILL_RELAYERROR.Items1"), resources.GetString("APPLIFILL_RELAYERROR.Items2"), resources.GetString("APPLIFILL_RELAYERROR.Items3"), resources.GetString("APPLIFILL_RELAYERROR.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYERROR, "APPLIFILL_RELAYERROR")
@@ -580,7 +580,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYPAUSE, "LabelAPPLIFILL_RELAYPAUSE")
         Me.LabelAPPLIFILL_RELAYPAUSE.Name = "LabelAPPLIFILL_RELAYPAUSE"
         Me.LabelAPPLIFILL_RELAYPAUSE.Tag = "4"
-        Me.APPLIFILL_RELAYPAUSE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYPAUSE.DropDownWidth = 200
         Me.APPLIFILL_RELAYPAUSE.FormattingEnabled = True
         Me.APPLIFILL_RELAYPAUSE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYPAUSE.Items"), resources.GetString("APPLIFILL_RELAYPAUSE.Items1"), resources.GetString("APPLIFILL_RELAYPAUSE.Items2"), resources.GetString("APPLIFILL_RELAYPAUSE.Items3"), resources.GetString("APPLIFILL_RELAYPAUSE.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYPAUSE, "APPLIFILL_RELAYPAUSE")
@@ -593,7 +593,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYACTIVE, "LabelAPPLIFILL_RELAYACTIVE")
         Me.LabelAPPLIFILL_RELAYACTIVE.Name = "LabelAPPLIFILL_RELAYACTIVE"
         Me.LabelAPPLIFILL_RELAYACTIVE.Tag = "3"
-        Me.APPLIFILL_RELAYACTIVE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYACTIVE.DropDownWidth = 200
         Me.APPLIFILL_RELAYACTIVE.FormattingEnabled = True
         Me.APPLIFILL_RELAYACTIVE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYACTIVE.Items"), resources.GetString("APPLIFILL_RELAYACTIVE.Items1"), resources.GetString("APPLIFILL_RELAYACTIVE.Items2"), resources.GetString("APPLIFILL_RELAYACTIVE.Items3"), resources.GetString("APPLIFILL_RELAYACTIVE.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYACTIVE, "APPLIFILL_RELAYACTIVE")
@@ -606,7 +606,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYCOARSE, "LabelAPPLIFILL_RELAYCOARSE")
         Me.LabelAPPLIFILL_RELAYCOARSE.Name = "LabelAPPLIFILL_RELAYCOARSE"
         Me.LabelAPPLIFILL_RELAYCOARSE.Tag = "2"
-        Me.APPLIFILL_RELAYCOARSE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYCOARSE.DropDownWidth = 200
         Me.APPLIFILL_RELAYCOARSE.FormattingEnabled = True
         Me.APPLIFILL_RELAYCOARSE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYCOARSE.Items"), resources.GetString("APPLIFILL_RELAYCOARSE.Items1"), resources.GetString("APPLIFILL_RELAYCOARSE.Items2"), resources.GetString("APPLIFILL_RELAYCOARSE.Items3"), resources.GetString("APPLIFILL_RELAYCOARSE.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYCOARSE, "APPLIFILL_RELAYCOARSE")
@@ -619,7 +619,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_RELAYFINE, "LabelAPPLIFILL_RELAYFINE")
         Me.LabelAPPLIFILL_RELAYFINE.Name = "LabelAPPLIFILL_RELAYFINE"
         Me.LabelAPPLIFILL_RELAYFINE.Tag = "1"
-        Me.APPLIFILL_RELAYFINE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_RELAYFINE.DropDownWidth = 200
         Me.APPLIFILL_RELAYFINE.FormattingEnabled = True
         Me.APPLIFILL_RELAYFINE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_RELAYFINE.Items"), resources.GetString("APPLIFILL_RELAYFINE.Items1"), resources.GetString("APPLIFILL_RELAYFINE.Items2"), resources.GetString("APPLIFILL_RELAYFINE.Items3"), resources.GetString("APPLIFILL_RELAYFINE.Items4")})
         resources.ApplyResources(Me.APPLIFILL_RELAYFINE, "APPLIFILL_RELAYFINE")
@@ -654,7 +654,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_INPUTUNLOAD, "LabelAPPLIFILL_INPUTUNLOAD")
         Me.LabelAPPLIFILL_INPUTUNLOAD.Name = "LabelAPPLIFILL_INPUTUNLOAD"
         Me.LabelAPPLIFILL_INPUTUNLOAD.Tag = "6"
-        Me.APPLIFILL_INPUTUNLOAD.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_INPUTUNLOAD.DropDownWidth = 200
         Me.APPLIFILL_INPUTUNLOAD.FormattingEnabled = True
         Me.APPLIFILL_INPUTUNLOAD.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INPUTUNLOAD.Items"), resources.GetString("APPLIFILL_INPUTUNLOAD.Items1"), resources.GetString("APPLIFILL_INPUTUNLOAD.Items2"), resources.GetString("APPLIFILL_INPUTUNLOAD.Items3")})
         resources.ApplyResources(Me.APPLIFILL_INPUTUNLOAD, "APPLIFILL_INPUTUNLOAD")
@@ -667,7 +667,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_INPUTBLOCK, "LabelAPPLIFILL_INPUTBLOCK")
         Me.LabelAPPLIFILL_INPUTBLOCK.Name = "LabelAPPLIFILL_INPUTBLOCK"
         Me.LabelAPPLIFILL_INPUTBLOCK.Tag = "5"
-        Me.APPLIFILL_INPUTBLOCK.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_INPUTBLOCK.DropDownWidth = 200
         Me.APPLIFILL_INPUTBLOCK.FormattingEnabled = True
         Me.APPLIFILL_INPUTBLOCK.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INPUTBLOCK.Items"), resources.GetString("APPLIFILL_INPUTBLOCK.Items1"), resources.GetString("APPLIFILL_INPUTBLOCK.Items2"), resources.GetString("APPLIFILL_INPUTBLOCK.Items3")})
         resources.ApplyResources(Me.APPLIFILL_INPUTBLOCK, "APPLIFILL_INPUTBLOCK")
@@ -680,7 +680,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_INPUTCONTINUE, "LabelAPPLIFILL_INPUTCONTINUE")
         Me.LabelAPPLIFILL_INPUTCONTINUE.Name = "LabelAPPLIFILL_INPUTCONTINUE"
         Me.LabelAPPLIFILL_INPUTCONTINUE.Tag = "4"
-        Me.APPLIFILL_INPUTCONTINUE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_INPUTCONTINUE.DropDownWidth = 200
         Me.APPLIFILL_INPUTCONTINUE.FormattingEnabled = True
         Me.APPLIFILL_INPUTCONTINUE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INPUTCONTINUE.Items"), resources.GetString("APPLIFILL_INPUTCONTINUE.Items1"), resources.GetString("APPLIFILL_INPUTCONTINUE.Items2"), resources.GetString("APPLIFILL_INPUTCONTINUE.Items3")})
         resources.ApplyResources(Me.APPLIFILL_INPUTCONTINUE, "APPLIFILL_INPUTCONTINUE")
@@ -693,7 +693,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_INPUTCANCEL, "LabelAPPLIFILL_INPUTCANCEL")
         Me.LabelAPPLIFILL_INPUTCANCEL.Name = "LabelAPPLIFILL_INPUTCANCEL"
         Me.LabelAPPLIFILL_INPUTCANCEL.Tag = "3"
-        Me.APPLIFILL_INPUTCANCEL.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_INPUTCANCEL.DropDownWidth = 200
         Me.APPLIFILL_INPUTCANCEL.FormattingEnabled = True
         Me.APPLIFILL_INPUTCANCEL.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INPUTCANCEL.Items"), resources.GetString("APPLIFILL_INPUTCANCEL.Items1"), resources.GetString("APPLIFILL_INPUTCANCEL.Items2"), resources.GetString("APPLIFILL_INPUTCANCEL.Items3")})
         resources.ApplyResources(Me.APPLIFILL_INPUTCANCEL, "APPLIFILL_INPUTCANCEL")
@@ -706,7 +706,7 @@ Partial Class FrmPrincipal
         resources.ApplyResources(Me.LabelAPPLIFILL_INPUTPAUSE, "LabelAPPLIFILL_INPUTPAUSE")
         Me.LabelAPPLIFILL_INPUTPAUSE.Name = "LabelAPPLIFILL_INPUTPAUSE"
         Me.LabelAPPLIFILL_INPUTPAUSE.Tag = "2"
-        Me.APPLIFILL_INPUTPAUSE.DropDownWidth = IntervaloTimerEquipo
+        Me.APPLIFILL_INPUTPAUSE.DropDownWidth = 200
         Me.APPLIFILL_INPUTPAUSE.FormattingEnabled = True
         Me.APPLIFILL_INPUTPAUSE.Items.AddRange(New Object() {resources.GetString("APPLIFILL_INPUTPAUSE.Items"), resources.GetString("APPLIFILL_INPUTPAUSE.Items1"), resources.GetString("APPLIFILL_INPUTPAUSE.Items2"), resources.GetString("APPLIFILL_INPUTPAUSE.Items3")})
         resources.ApplyResources(Me.APPLIFILL_INPUTPAUSE, "APPLIFILL_INPUTPAUSE")

@@ -1432,7 +1432,7 @@ Partial Class FrmPrincipal
         '
         'SD2_TYPE
         '
-        Me.SD2_TYPE.DropDownWidth = IntervaloTimerEquipo
+        Me.SD2_TYPE.DropDownWidth = 200
         Me.SD2_TYPE.FormattingEnabled = True
 
     End Sub
