@@ -738,7 +738,7 @@ Public Class FormBootLoader
             ' In this branch BytesAGrabar holds the size of the boot area, for example 16384. It
             ' is reused further down as the length of the copy placed after the firmware.
             BytesAGrabar = offsetInicial
-            SectorsEraseOK = EraseFlashSectors(PuertoSerie, txtInfo, first_sector, lastBootSector + ultim_sector)
+            SectorsEraseOK = EraseFlashSectors(PuertoSerie, txtInfo, first_sector, ultim_sector - lastBootSector)
             If SectorsEraseOK <> 1 Then
                 txtInfo.Text &= My.Resources.textos._Fail
                 MsgBox(My.Resources.textos.ErrorEraseFlash, MsgBoxStyle.Critical)

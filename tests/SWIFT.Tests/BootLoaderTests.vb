@@ -154,6 +154,26 @@ Public Class BootLoaderTests
     End Sub
 
     <Fact>
+    Public Sub UpdateOfALargeImageErasesOnlyTheSectorsItUses()
+        Dim equipo As Indicator = Dispositivo.Equipo()
+        Declaraciones.RemoteSNRSelected = 0
+        Dim imagen As Byte() = Firmware("AV00", largo:=20480)
+        Dim nombre As String = Archivo(imagen)
+        ' Sector 20: past the image's 10 sectors and the 9 that take the boot area's copy.
+        SyncLock equipo
+            equipo.Flash(40960) = &H5A
+        End SyncLock
+        Dim mensajes = EnBootLoader(
+            Sub(b)
+                ElegirArchivo(b, nombre)
+                b.butActualizar.PerformClick()
+            End Sub)
+        Assert.Empty(mensajes)
+        Assert.Equal(imagen, Flash(equipo, 20480))
+        Assert.Equal(&H5A, Flash(equipo, 40961)(40960))
+    End Sub
+
+    <Fact>
     Public Sub VerificationMismatchIsReported()
         Dim equipo As Indicator = Dispositivo.Equipo()
         Declaraciones.RemoteSNRSelected = 0
